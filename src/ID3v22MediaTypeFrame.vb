@@ -1,0 +1,44 @@
+''' <summary>
+''' Represents the ID3 v2.2 Media type text frame.
+''' </summary>
+Public Class ID3v22MediaTypeFrame
+
+  Inherits ID3v2MediaTypeFrame
+
+#Region "Member Variables"
+
+  Private Const mFrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v22MediaType
+  Private Const mFrameID As String = "TMT"
+  Private Const mTagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v22
+
+#End Region
+
+#Region "Construction"
+
+  ''' <summary>
+  ''' Friend, so only the library's reader builds this frame from raw bytes.
+  ''' </summary>
+  Friend Sub New(ByVal frameBytes() As Byte)
+
+    MyBase.New(mFrameType, mFrameID, mTagVersion, frameBytes)
+
+  End Sub
+
+  ''' <summary>
+  ''' Starts with ISO-8859-1 encoding. No constructor of this frame takes an encoding.
+  ''' </summary>
+  Public Sub New()
+
+    MyBase.New(mFrameType, mFrameID, mTagVersion)
+
+  End Sub
+
+  Public Sub New(ByVal mediaType As String)
+
+    MyBase.New(mFrameType, mFrameID, mTagVersion, mediaType)
+
+  End Sub
+
+#End Region
+
+End Class

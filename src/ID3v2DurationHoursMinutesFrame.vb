@@ -1,0 +1,105 @@
+Public MustInherit Class ID3v2DurationHoursMinutesFrame
+  Inherits ID3v2TextEncodingFrame
+
+#Region "Private Instance Fields"
+
+  Private Const DURATION_HOURS_MINUTES_FRAME_NAME As String = "Duration (HH:MM)"
+  Private Const DURATION_HOURS_MINUTES_DESCRIPTION As String = "Duration of the track in HH:MM format"
+
+  ''' <summary>
+  ''' The duration is the real state. Text is derived from it only when bytes or a display string
+  ''' are produced.
+  ''' </summary>
+  Private m_duration As TimeSpan
+
+#End Region
+
+#Region "Constructors"
+
+  Protected Sub New(ByVal frameType As ID3v2FrameTypes, _
+                    ByVal frameID As String, _
+                    ByVal tagVersion As ID3v2TagVersions)
+
+    MyBase.New(frameType, frameID, DURATION_HOURS_MINUTES_FRAME_NAME, DURATION_HOURS_MINUTES_DESCRIPTION, tagVersion, TextEncodingTypes.ISO88591)
+
+  End Sub
+
+  Protected Sub New(ByVal frameType As ID3v2FrameTypes, _
+                    ByVal frameID As String, _
+                    ByVal tagVersion As ID3v2TagVersions, _
+                    ByVal duration As TimeSpan)
+
+    MyBase.New(frameType, frameID, DURATION_HOURS_MINUTES_FRAME_NAME, DURATION_HOURS_MINUTES_DESCRIPTION, tagVersion, TextEncodingTypes.ISO88591)
+
+    m_duration = duration
+
+  End Sub
+
+#End Region
+
+#Region "Public Instance Properties/Methods"
+
+  Public Property Duration() As TimeSpan
+    Get
+      Return m_duration
+    End Get
+    Set(ByVal value As TimeSpan)
+      m_duration = value
+    End Set
+  End Property
+
+#End Region
+
+#Region "Internal Instance Properties/Methods"
+
+  Friend Overrides Function GetFrameBytes() As Byte()
+
+    SetText()
+
+    Return MyBase.GetFrameBytes()
+
+  End Function
+
+  Public Overrides Function ToString() As String
+
+    SetText()
+
+    Return MyBase.ToString()
+
+  End Function
+
+#End Region
+
+#Region "Private Methods"
+
+  ''' <summary>
+  ''' Writes only the Hours and Minutes components, unpadded, with no seconds or days. For
+  ''' example, 1:05:30 becomes "1:5" and 1.02:00:00 becomes "2:0".
+  ''' </summary>
+  Private Sub SetText()
+
+    ' A zero duration is written as empty text.
+    If m_duration.Equals(TimeSpan.Zero) = False Then
+      Text = m_duration.Hours & ":" & m_duration.Minutes
+    Else
+      Text = String.Empty
+    End If
+
+  End Sub
+
+#End Region
+
+#Region "Public Overrides Instance Properties/Methods"
+
+  ''' <summary>
+  ''' Only a positive duration counts as set; zero or negative leaves the frame unset.
+  ''' </summary>
+  Public Overrides ReadOnly Property IsSet() As Boolean
+    Get
+      Return m_duration.CompareTo(TimeSpan.Zero) > 0
+    End Get
+  End Property
+
+#End Region
+
+End Class
