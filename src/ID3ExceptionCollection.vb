@@ -18,12 +18,11 @@ Public Class ID3ExceptionCollection
     End Sub
 
     ''' <summary>
-    ''' Each entry is cast to ID3TagException, so only entries of that type can be read back
-    ''' through this property.
+    ''' Entries are read back as the UltraID3Exception that Add takes.
     ''' </summary>
-    Default Public ReadOnly Property Item(ByVal index As Integer) As ID3TagException
+    Default Public ReadOnly Property Item(ByVal index As Integer) As UltraID3Exception
         Get
-            Return DirectCast(Me.List(index), ID3TagException)
+            Return DirectCast(Me.List(index), UltraID3Exception)
         End Get
     End Property
 

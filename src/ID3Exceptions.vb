@@ -1,3 +1,104 @@
+#Region " Base Exceptions"
+
+''' <summary>
+''' Base of every exception this library raises.
+''' </summary>
+Public MustInherit Class UltraID3Exception
+	Inherits Exception
+
+	Protected Sub New(ByVal message As String)
+		MyBase.New(message)
+	End Sub
+
+	Protected Sub New(ByVal message As String, ByVal innerException As Exception)
+		MyBase.New(message, innerException)
+	End Sub
+
+End Class
+
+''' <summary>
+''' A problem found in the metadata of a file: a tag, a frame or the MPEG information. The level
+''' tells an error from a warning.
+''' </summary>
+Public MustInherit Class ID3MetaDataException
+	Inherits UltraID3Exception
+
+	Private _exceptionLevel As ID3ExceptionLevels
+
+	Protected Sub New(ByVal parent As MetaData, ByVal message As String, ByVal id3ExceptionLevel As ID3ExceptionLevels)
+		MyBase.New(message)
+		_exceptionLevel = id3ExceptionLevel
+	End Sub
+
+	Protected Sub New(ByVal message As String, ByVal metaDataType As MetaDataTypes, ByVal id3ExceptionLevel As ID3ExceptionLevels)
+		MyBase.New(message)
+		_exceptionLevel = id3ExceptionLevel
+	End Sub
+
+	Public ReadOnly Property ExceptionLevel() As ID3ExceptionLevels
+		Get
+			Return _exceptionLevel
+		End Get
+	End Property
+
+End Class
+
+' A problem in an ID3v1 or ID3v2 tag, or in one of its frames
+Public MustInherit Class ID3TagException
+	Inherits ID3MetaDataException
+
+	Protected Sub New(ByVal parent As MetaData, ByVal message As String, ByVal id3ExceptionLevel As ID3ExceptionLevels)
+		MyBase.New(parent, message, id3ExceptionLevel)
+	End Sub
+
+	Protected Sub New(ByVal message As String, ByVal metaDataType As MetaDataTypes, ByVal id3ExceptionLevel As ID3ExceptionLevels)
+		MyBase.New(message, metaDataType, id3ExceptionLevel)
+	End Sub
+
+End Class
+
+' A problem with the value of one field of an ID3v1 tag or an ID3v2 frame
+Public MustInherit Class ID3FieldException
+	Inherits ID3TagException
+
+	Protected Sub New(ByVal parent As MetaData, ByVal message As String, ByVal id3ExceptionLevel As ID3ExceptionLevels)
+		MyBase.New(parent, message, id3ExceptionLevel)
+	End Sub
+
+End Class
+
+' A field value that is not in the format the field takes
+Public MustInherit Class ID3FieldValueFormatException
+	Inherits ID3FieldException
+
+	Protected Sub New(ByVal parent As MetaData, ByVal fieldName As String, ByVal fieldValue As String, ByVal validFormat As String)
+		MyBase.New(parent, _
+		 String.Format("The {0} value ('{1}') is not in a valid format.  The valid format is: {2}", fieldName, fieldValue, validFormat), _
+		 ID3ExceptionLevels.Error)
+	End Sub
+
+End Class
+
+Public Class ID3ZeroLengthFileException
+	Inherits UltraID3Exception
+
+	Protected Friend Sub New()
+		MyBase.New("The file is empty (zero bytes long).")
+	End Sub
+
+End Class
+
+Public Class ID3ReadOnlyFileException
+	Inherits UltraID3Exception
+
+	Protected Friend Sub New()
+		MyBase.New("The file is read-only, so its tags cannot be written.")
+	End Sub
+
+End Class
+
+#End Region
+
 #Region " Field Value Format exceptions"
 
 ' ID3v1 Year Format Exception
@@ -112,6 +213,97 @@ Public Class ID3v2SizeBytesFormatException
 
 	Protected Friend Sub New(ByVal parent As ID3v2SizeBytesFrame, ByVal sizeBytes As Long)
 		MyBase.New(parent, "Size (Bytes)", sizeBytes.ToString, SizeBytesFormat)
+	End Sub
+
+End Class
+
+' ID3v1 Track Number Format Exception
+Public Class ID3v1TrackNumFormatException
+	Inherits ID3FieldValueFormatException
+
+	Const TrackNumFormat As String = "Either blank or a number between 1 and 255"
+
+	Protected Friend Sub New(ByVal parent As ID3v1Tag, ByVal trackNumText As String)
+		MyBase.New(parent, "Track Number", trackNumText, TrackNumFormat)
+	End Sub
+
+	Protected Friend Sub New(ByVal parent As ID3v1Tag, ByVal trackNum As Short)
+		MyBase.New(parent, "Track Number", trackNum.ToString, TrackNumFormat)
+	End Sub
+
+End Class
+
+Public Class ID3v2InvalidImageFormatCodeException
+	Inherits ID3FieldValueFormatException
+
+	Protected Friend Sub New(ByVal parent As ID3v22PictureFrame, ByVal imageFormatCode As String)
+		MyBase.New(parent, "Image Format", imageFormatCode, "Either blank or three characters, such as 'PNG' or 'JPG'")
+	End Sub
+
+End Class
+
+Public Class ID3v2InvalidLanguageCodeException
+	Inherits ID3FieldValueFormatException
+
+	Protected Friend Sub New(ByVal parent As ID3v2Frame, ByVal languageCode As String)
+		MyBase.New(parent, "Language", languageCode, "Either blank or a three letter language code")
+	End Sub
+
+End Class
+
+Public Class ID3v2BeatsPerMinuteFormatException
+	Inherits ID3FieldValueFormatException
+
+	Const BeatsPerMinuteFormat As String = "A positive whole number"
+
+	Protected Friend Sub New(ByVal parent As ID3v2BeatsPerMinuteFrame, ByVal beatsPerMinuteText As String)
+		MyBase.New(parent, "Beats Per Minute", beatsPerMinuteText, BeatsPerMinuteFormat)
+	End Sub
+
+	Protected Friend Sub New(ByVal parent As ID3v2BeatsPerMinuteFrame, ByVal beatsPerMinute As Long)
+		MyBase.New(parent, "Beats Per Minute", beatsPerMinute.ToString, BeatsPerMinuteFormat)
+	End Sub
+
+End Class
+
+Public Class ID3v2DurationMillisecondsFormatException
+	Inherits ID3FieldValueFormatException
+
+	Const DurationFormat As String = "A positive whole number"
+
+	Protected Friend Sub New(ByVal parent As ID3v2DurationMillisecondsFrame, ByVal durationText As String)
+		MyBase.New(parent, "Duration (Milliseconds)", durationText, DurationFormat)
+	End Sub
+
+	Protected Friend Sub New(ByVal parent As ID3v2DurationMillisecondsFrame, ByVal durationMilliseconds As Long)
+		MyBase.New(parent, "Duration (Milliseconds)", durationMilliseconds.ToString, DurationFormat)
+	End Sub
+
+End Class
+
+Public Class ID3v2OriginalYearFormatException
+	Inherits ID3FieldValueFormatException
+
+	Protected Friend Sub New(ByVal parent As ID3v2OriginalYearFrame, ByVal originalYear As System.Nullable(Of Int16))
+		MyBase.New(parent, "Original Year", originalYear.ToString, "Either a blank value or a four digit integer")
+	End Sub
+
+End Class
+
+Public Class ID3v2PartNumFormatException
+	Inherits ID3FieldValueFormatException
+
+	Protected Friend Sub New(ByVal parent As ID3v2PartOfSetFrame, ByVal partNumText As String)
+		MyBase.New(parent, "Part Number", partNumText, "Either blank or a number between 1 and 255")
+	End Sub
+
+End Class
+
+Public Class ID3v2PartCountFormatException
+	Inherits ID3FieldValueFormatException
+
+	Protected Friend Sub New(ByVal parent As ID3v2PartOfSetFrame, ByVal partCountText As String)
+		MyBase.New(parent, "Part Count", partCountText, "A number between 1 and 255")
 	End Sub
 
 End Class

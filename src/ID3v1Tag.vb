@@ -109,7 +109,7 @@ Public Class ID3v1Tag
 			Try
 				' If parsing fails, mintYear stays Nothing and the raw text is kept in the
 				' recorded exception.
-				mintYear = StringToYear(strTemp)
+				mintYear = ToNullableShort(strTemp)
 			Catch expFormat As FormatException
 				mExceptions.Add(New ID3YearFormatException(Me, strTemp))
 			Catch expOverflow As OverflowException
@@ -318,7 +318,7 @@ Public Class ID3v1Tag
 			Return mintYear
 		End Get
 		Set(ByVal Value As Short?)
-			If IsValidYear(Value) Then
+			If Value.IsValidYear Then
 				mintYear = Value
 			Else
 				Throw New ID3YearFormatException(Me, Value)
@@ -399,7 +399,7 @@ Public Class ID3v1Tag
 
 			Dim fs As New System.IO.FileStream(mstrFilename, IO.FileMode.Open, System.IO.FileAccess.ReadWrite)
 
-			Dim writer As New System.IO.BinaryWriter(fs, GetID3v1TextEncoding())
+			Dim writer As New System.IO.BinaryWriter(fs, getISO88591Encoding())
 
 			' Find out if ID3v1 tag already exists
 			Dim lngID3v1StartLocation As Long
@@ -421,27 +421,27 @@ Public Class ID3v1Tag
 			writer.Write(bytesTagID)
 
 			' Next 30 bytes should be the article title
-			writer.Write(GetID3v1TextEncoding().GetBytes(mstrTitle.PadRight(30, ControlChars.NullChar)))
+			writer.Write(getISO88591Encoding().GetBytes(mstrTitle.PadRight(30, ControlChars.NullChar)))
 
 			' Next 30 bytes should be the artist
-			writer.Write(GetID3v1TextEncoding().GetBytes(mstrArtist.PadRight(30, ControlChars.NullChar)))
+			writer.Write(getISO88591Encoding().GetBytes(mstrArtist.PadRight(30, ControlChars.NullChar)))
 
 			' Next 30 bytes should be the album name
-			writer.Write(GetID3v1TextEncoding().GetBytes(mstrAlbum.PadRight(30, ControlChars.NullChar)))
+			writer.Write(getISO88591Encoding().GetBytes(mstrAlbum.PadRight(30, ControlChars.NullChar)))
 
 			' Next 4 bytes should be the year, in a four-digit string
-			writer.Write(GetID3v1TextEncoding().GetBytes(mintYear.ToString.PadRight(4, ControlChars.NullChar)))
+			writer.Write(getISO88591Encoding().GetBytes(mintYear.ToString.PadRight(4, ControlChars.NullChar)))
 
 			' 30 bytes contain the comments
 			' Denote as v1.1 tag by setting the end of the comment to "\0"
 			If (mbytTrackNum.HasValue) Then
 				' 28 characters, a null and the track byte keep the block at 30 bytes. The
 				' reader expects the null at index 28.
-				writer.Write(GetID3v1TextEncoding().GetBytes(mstrComments.PadRight(28, ControlChars.NullChar)))
+				writer.Write(getISO88591Encoding().GetBytes(mstrComments.PadRight(28, ControlChars.NullChar)))
 				writer.Write(ControlChars.NullChar)
 				writer.Write(mbytTrackNum.Value)
 			Else
-				writer.Write(GetID3v1TextEncoding().GetBytes(mstrComments.PadRight(30, ControlChars.NullChar)))
+				writer.Write(getISO88591Encoding().GetBytes(mstrComments.PadRight(30, ControlChars.NullChar)))
 			End If
 
 			' Last byte is the genre
@@ -543,7 +543,7 @@ Public Class ID3v1Tag
 		Try
 			' Parse errors are turned into ID3YearFormatException, so callers catch a single
 			' exception type.
-			yearValue = StringToYear(yearText)
+			yearValue = ToNullableShort(yearText)
 		Catch expFormat As FormatException
 			Throw New ID3YearFormatException(Me, yearText)
 		Catch expOverflow As OverflowException
@@ -561,7 +561,7 @@ Public Class ID3v1Tag
 		Try
 			' Parse errors are turned into ID3v1TrackNumFormatException, so callers catch a
 			' single exception type.
-			trackNumValue = StringToTrackNum(trackNumText)
+			trackNumValue = trackNumText.ParseByte
 		Catch expFormat As FormatException
 			Throw New ID3v1TrackNumFormatException(Me, trackNumText)
 		Catch expOverflow As OverflowException

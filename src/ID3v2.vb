@@ -212,7 +212,7 @@ Public Class ID3v23PictureFrame
 
             ' The description starts two bytes past the MIME terminator, just after the
             ' picture type byte.
-            Dim indexOfDescriptionNull As Integer = findNextUnicodeNullIndex(FrameData, indexOfNextNull + 2, encodingType)
+            Dim indexOfDescriptionNull As Integer = FindTextTerminatorIndex(FrameData, indexOfNextNull + 2, encodingType)
             Dim startOfPictureByteIndex As Integer
 
             ' The description terminator is one byte wide for ISO-8859-1 and two for Unicode,
@@ -237,7 +237,7 @@ Public Class ID3v23PictureFrame
 
                 ' The length excludes the terminator. If the description null is found at 17,
                 ' this is 17 - 10 - 2 = 5 characters for "Cover".
-                .Description = getString(Me, FrameData, indexOfNextNull + 2, indexOfDescriptionNull - indexOfNextNull - 2, encodingType)
+                .Description = BytesToString(Me, FrameData, indexOfNextNull + 2, indexOfDescriptionNull - indexOfNextNull - 2, encodingType)
 
                 Dim pictureBitmapStream As New MemoryStream(FrameData, startOfPictureByteIndex, FrameData.Length - startOfPictureByteIndex)
 
@@ -347,7 +347,7 @@ Public Class ID3v23PictureFrame
     Friend Overrides Function GetFrameBytes() As Byte()
 
         Dim MIMETypeBytes As Byte() = getISO88591Encoding().GetBytes(mstrMIMEType)
-        Dim descriptionBytesUnicode As Byte() = getBytes(Me, Description, TextEncodingType)
+        Dim descriptionBytesUnicode As Byte() = StringToBytes(Me, Description, TextEncodingType)
 
         ' The image has to be saved to a stream since the user could be
         ' trying to save a .JPG image as a .PNG image
@@ -415,7 +415,7 @@ Public Class ID3v23PictureFrame
 
         End If
 
-        Return String.Format("Size: {0}x{1}; Type: '{2}'; Description: {3}; MIME Type: '{4}'; Text Encoding: {5}", width, hight, Me.PictureType.ToString, getString(Me.Description), mstrMIMEType, Me.TextEncodingType.ToString)
+        Return String.Format("Size: {0}x{1}; Type: '{2}'; Description: {3}; MIME Type: '{4}'; Text Encoding: {5}", width, hight, Me.PictureType.ToString, Me.Description.AsDisplayString(), mstrMIMEType, Me.TextEncodingType.ToString)
 
     End Function
 

@@ -1,7 +1,7 @@
 Public Class ID3v22CommercialInformationWebAddressFrame
 	Inherits ID3v2CommercialInformationWebAddressFrame
 
-	Private Const mcFrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23CommercialInformationWebAddress
+	Private Const mcFrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v22CommercialInformationWebAddress
 	Private Const strFrameID As String = "WCM"
 	Private Const mcTagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v22
 

@@ -1,7 +1,7 @@
 Public Class ID3v22CopyrightInformationWebAddressFrame
   Inherits ID3v2CopyrightInformationWebAddressFrame
 
-  Private Const FRAME_TYPE As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23CopyrightInformationWebAddress
+  Private Const FRAME_TYPE As ID3v2FrameTypes = ID3v2FrameTypes.ID3v22CopyrightInformationWebAddress
   Private Const FRAME_ID As String = "WCP"
   Private Const TAG_VERSION As ID3v2TagVersions = ID3v2TagVersions.ID3v22
 

@@ -8,9 +8,9 @@ Public Class ID3v22OfficialAudioSourceWebAddressFrame
 #Region "Member Variables"
 
   Private Const mFrameType As ID3v2FrameTypes = _
-    ID3v2FrameTypes.ID3v23OfficialAudioSourceWebAddress
+    ID3v2FrameTypes.ID3v22OfficialAudioSourceWebAddress
   Private Const mFrameID As String = "WAS"
-  Private Const mTagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
+  Private Const mTagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v22
 
 #End Region
 

@@ -31,7 +31,7 @@ Public Class ID3v22PictureFrame
 
         ' The result is the index where the description terminator begins, so the description
         ' length is this value minus 5.
-        Dim DescriptionEndByteStart As Integer = frameBytes.fnc_FindNextTextBytes(5, TextEncoding)
+        Dim DescriptionEndByteStart As Integer = frameBytes.FindTextTerminatorIndex(5, TextEncoding)
 
         Dim PictureStartByteIndex As Integer
         ' The terminator is one byte for ISO-8859-1 and two for Unicode. For example, a terminator
@@ -47,9 +47,9 @@ Public Class ID3v22PictureFrame
             With Me
                 ' The three characters are kept as read, nulls included. The ImageFormatCode
                 ' getter trims them.
-                .m_imageFormatCode = ISO88591EncodingForTag.GetChars(frameBytes, 1, 3)
+                .m_imageFormatCode = getISO88591Encoding().GetChars(frameBytes, 1, 3)
                 .PictureType = PictureType
-                .Description = fnc_GetString(Me, frameBytes, 5, DescriptionEndByteStart - 5, TextEncoding)
+                .Description = BytesToString(Me, frameBytes, 5, DescriptionEndByteStart - 5, TextEncoding)
 
                 ' The stream is not closed because GDI+ needs the source stream for the lifetime
                 ' of an Image created from it.
@@ -118,12 +118,12 @@ Public Class ID3v22PictureFrame
     ''' called.
     ''' </summary>
     Friend Overrides Function GetFrameBytes() As Byte()
-        Dim DescBytes As Byte() = fnc_GetBytes(Me, Me.Description, Me.TextEncodingType)
+        Dim DescBytes As Byte() = StringToBytes(Me, Me.Description, Me.TextEncodingType)
 
         ' Convert the picture to arrayBytes
         Dim ms As New MemoryStream
-        Dim cleanFormatCode As String = CleanString(New String(Me.m_imageFormatCode))
-        Dim ImageFormatCodeBytes As Byte() = ISO88591EncodingForTag.GetBytes(cleanFormatCode)
+        Dim cleanFormatCode As String = StripZeroBytes(New String(Me.m_imageFormatCode))
+        Dim ImageFormatCodeBytes As Byte() = getISO88591Encoding().GetBytes(cleanFormatCode)
         ' An in-memory bitmap has the MemoryBmp raw format, which has no encoder, so it is saved
         ' as BMP. Decoded images keep their original format.
         If Me.Picture.RawFormat.Guid <> ImageFormat.MemoryBmp.Guid Then
@@ -163,7 +163,7 @@ Public Class ID3v22PictureFrame
                              Width, _
                              Height, _
                              Me.PictureType.ToString, _
-                             Description.NullToStringEmpty, _
+                             Description.AsDisplayString, _
                              New String(Me.m_imageFormatCode), _
                              Me.TextEncodingType.ToString)
     End Function

@@ -5,7 +5,7 @@ Public Class ID3v22PublisherWebAddressFrame
     Inherits ID3v2PublisherWebAddressFrame
 
 #Region "Class Constants"
-    Private Const FRAME_TYPE As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23PublisherWebAddress
+    Private Const FRAME_TYPE As ID3v2FrameTypes = ID3v2FrameTypes.ID3v22PublisherWebAddress
     Private Const FRAME_ID As String = "WPB"
     Private Const TAG_VERSION As ID3v2TagVersions = ID3v2TagVersions.ID3v22
 #End Region

@@ -37,11 +37,11 @@ Public Class ID3v23PlayCounterFrame
         MyBase.New(ID3v2FrameTypes.ID3v23PlayCounter, "PCNT", "Play Counter", "Play counter", ID3v2TagVersions.ID3v23)
 
         Try
-            mintCounter = getInt32Value(FrameData)
+            mintCounter = ConvertFromBigEndian32(FrameData)
 
         Catch ex As ArgumentException
 
-            ' Only an ArgumentException from getInt32Value is recorded, reported as
+            ' Only an ArgumentException from ConvertFromBigEndian32 is recorded, reported as
             ' FrameData.Length bytes against an expected 4. Any other exception leaves the
             ' constructor.
             Exceptions.Add(New ID3v2InvalidFieldDataLengthException(Me, "Counter", FrameData.Length, 4))
@@ -81,7 +81,7 @@ Public Class ID3v23PlayCounterFrame
 
     Public Overrides Function ToString() As String
 
-        Return String.Format("Play Counter: {0}", getString(mintCounter))
+        Return String.Format("Play Counter: {0}", mintCounter.AsDisplayString())
 
     End Function
 
@@ -98,10 +98,10 @@ Public Class ID3v23PlayCounterFrame
     ''' InvalidOperationException when no count is set.
     ''' </summary>
     Friend Overrides Function GetFrameBytes() As Byte()
-        Dim counterBytes As Byte() = getBytes(mintCounter.Value)
+        Dim counterBytes As Byte() = dwordToFourBytes(mintCounter.Value)
 
         ' The 4 matches the field length the parsing constructor expects.
-        counterBytes = getBytes(counterBytes, 4)
+        counterBytes = dwordToFourBytes(counterBytes, 4)
 
         Return counterBytes
     End Function
@@ -202,8 +202,8 @@ Public Class ID3v23PopularimeterFrame
             Dim eMail As String = New String(getISO88591Encoding().GetChars(FrameData, 0, indexOfFirstNull))
             Dim ratingValue As Byte = CByte(FrameData(indexOfFirstNull + 1))
             Dim frameInfo As String = New String(getISO88591Encoding().GetChars(FrameData))
-            Dim counterBytes As Byte() = getSubArray(FrameData, indexOfFirstNull + 2)
-            Dim counterValue As Integer = getInt32Value(counterBytes)
+            Dim counterBytes As Byte() = SubArray(FrameData, indexOfFirstNull + 2)
+            Dim counterValue As Integer = ConvertFromBigEndian32(counterBytes)
 
             ' The fields are assigned only after every read has succeeded, so a failed parse
             ' leaves e-mail, rating and counter all unset.
@@ -265,7 +265,7 @@ Public Class ID3v23PopularimeterFrame
 
     Public Overrides Function ToString() As String
 
-        Return String.Format("Rating: {0}; E-Mail: {1}; Counter: {2}", getString(mbytRating), getString(mstrEMail), getString(Me.Counter))
+        Return String.Format("Rating: {0}; E-Mail: {1}; Counter: {2}", mbytRating.AsDisplayString(), mstrEMail.AsDisplayString(), Me.Counter.AsDisplayString())
 
     End Function
 
@@ -354,7 +354,7 @@ Public Class ID3v23PrivateFrame
 
             mstrOwnerIdentifier = New String(getISO88591Encoding().GetChars(FrameData, 0, indexOfFirstNull))
 
-            mbytPrivateData = getSubArray(FrameData, indexOfFirstNull + 1)
+            mbytPrivateData = SubArray(FrameData, indexOfFirstNull + 1)
 
         Catch ex As Exception
 
@@ -444,7 +444,7 @@ Public Class ID3v23PrivateFrame
 
         End If
 
-        Return String.Format("Owner Identifier: {0}; Length of Private Data: {1}", getString(mstrOwnerIdentifier), length)
+        Return String.Format("Owner Identifier: {0}; Length of Private Data: {1}", mstrOwnerIdentifier.AsDisplayString(), length)
 
     End Function
 

@@ -128,7 +128,7 @@ Public Class ID3v23CompactDiscIdentifierFrame
   Public ReadOnly Property WindowsMediaPlayerCode() As String
     Get
       ' Decodes every byte of the frame as text, from index 0 to the end.
-      Return New String(Utility.TextEncoding.GetChars(_allFrameBytes, 0, _allFrameBytes.Length))
+      Return New String(getISO88591Encoding().GetChars(_allFrameBytes, 0, _allFrameBytes.Length))
     End Get
   End Property
 #End Region

@@ -83,7 +83,7 @@ Public Class ID3v23GeneralEncapsulatedObjectFrame
 			' The MIME type ends at the first single zero byte after index 1, whatever the
 			' encoding. Example: 00 'image/png' 00 gives index 10, so nine bytes are decoded
 			' and the file name starts at 11.
-			Dim endOfMimeTypeIndex As Integer = Array.IndexOf(theFrameBytes, Delimiters.StringNullTerminator, 1)
+			Dim endOfMimeTypeIndex As Integer = Array.IndexOf(theFrameBytes, c_byteNull, 1)
 
 			_mimeType = BytesToString(Me, theFrameBytes, 1, endOfMimeTypeIndex - 1, encodingType)
 
@@ -166,10 +166,10 @@ Public Class ID3v23GeneralEncapsulatedObjectFrame
 			' Fields are written in the order the byte constructor reads them.
 			.Write(CByte(TextEncodingType))
 			.Write(mimeTypeBytes)
-			.Write(Delimiters.StringNullTerminator)
+			.Write(c_byteNull)
 			.Write(filenameBytes)
 			.Write(objectDescriptionBytes)
-			.Write(Delimiters.StringNullTerminator)
+			.Write(c_byteNull)
 			.Write(EncapsulatedObject)
 		End With
 		Return myStream.ToArray()

@@ -30,7 +30,7 @@ Public Class ID3v23InitialKeyFrame
 	Public Sub New(initialKey As String)
 		' Unlike the sibling frames, this constructor sets the Default encoding first and then
 		' assigns Text itself.
-		MyBase.New(FrameType, FrameID, TagVersion, TextEncodingTypes.[Default])
+		MyBase.New(FrameType, FrameID, TagVersion, TextEncodingTypes.ISO88591)
 
 		Text = initialKey
 	End Sub

@@ -29,7 +29,7 @@ Public Class ID3v23InternetRadioStationNameFrame
 	''' <remarks>This version does not take a text encoding type.  The default text encoding is set to ISO-8859-1.</remarks>
 	Public Sub New(internetRadioStationName As String)
 		' The encoding is set to Default before the name is assigned through Text.
-		MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion, TextEncodingTypes.[Default])
+		MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion, TextEncodingTypes.ISO88591)
 		Text = internetRadioStationName
 	End Sub
 

@@ -31,7 +31,7 @@ Public Class ID3v23InternetRadioStationOwnerFrame
 	''' <remarks>This version does not take a text encoding type.  The default text encoding is set to ISO-8859-1.</remarks>
 	Public Sub New(internetRadioStationOwner As String)
 		' The Default encoding is set first, then the owner is stored through Text.
-		MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion, TextEncodingTypes.[Default])
+		MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion, TextEncodingTypes.ISO88591)
 		Text = internetRadioStationOwner
 	End Sub
 

@@ -99,21 +99,21 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
             Else
                 m_RightAdjustmentType = RelativeVolumeAdjustmentType.Decrement
             End If
-            Dim rightVolumeBytes() As Byte = Global.a.al(frameBytes, 2 + (0 * bytesPerValue), bytesPerValue)
-            m_RightVolumeChange = Global.a.al(rightVolumeBytes)
-            Dim rightPeakBytes() As Byte = Global.a.al(frameBytes, 2 + (2 * bytesPerValue), bytesPerValue)
-            m_RightPeakVolume = Global.a.al(rightPeakBytes)
+            Dim rightVolumeBytes() As Byte = SubArray(frameBytes, 2 + (0 * bytesPerValue), bytesPerValue)
+            m_RightVolumeChange = ConvertFromBigEndian16(rightVolumeBytes)
+            Dim rightPeakBytes() As Byte = SubArray(frameBytes, 2 + (2 * bytesPerValue), bytesPerValue)
+            m_RightPeakVolume = ConvertFromBigEndian16(rightPeakBytes)
             If (flags And &H2) = &H2 Then
                 m_LeftAdjustmentType = RelativeVolumeAdjustmentType.Increment
             Else
                 m_LeftAdjustmentType = RelativeVolumeAdjustmentType.Decrement
             End If
-            Dim leftVolumeBytes() As Byte = Global.a.al(frameBytes, 2 + (1 * bytesPerValue), bytesPerValue)
-            m_LeftVolumeChange = Global.a.al(leftVolumeBytes)
+            Dim leftVolumeBytes() As Byte = SubArray(frameBytes, 2 + (1 * bytesPerValue), bytesPerValue)
+            m_LeftVolumeChange = ConvertFromBigEndian16(leftVolumeBytes)
             ' Offset 8 equals 2 + (3 * bytesPerValue), so this fixed read lines up only
             ' because bytesPerValue is 2.
-            Dim leftPeakBytes() As Byte = Global.a.al(frameBytes, 8, 2)
-            m_LeftPeakVolume = Global.a.al(leftPeakBytes)
+            Dim leftPeakBytes() As Byte = SubArray(frameBytes, 8, 2)
+            m_LeftPeakVolume = ConvertFromBigEndian16(leftPeakBytes)
             ' Back channels are read only when the frame is longer than the 10 bytes the front
             ' pair needs; their values sit at bytes 10 to 17.
             If frameBytes.Length > (2 + (4 * bytesPerValue)) Then
@@ -122,19 +122,19 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
                 Else
                     m_RightBackAdjustmentType = RelativeVolumeAdjustmentType.Decrement
                 End If
-                Dim rightBackVolumeBytes() As Byte = Global.a.al(frameBytes, 2 + (4 * bytesPerValue), bytesPerValue)
-                m_RightBackVolumeChange = Global.a.al(rightBackVolumeBytes)
-                Dim rightBackPeakBytes() As Byte = Global.a.al(frameBytes, 2 + (6 * bytesPerValue), bytesPerValue)
-                m_RightBackPeakVolume = Global.a.al(rightBackPeakBytes)
+                Dim rightBackVolumeBytes() As Byte = SubArray(frameBytes, 2 + (4 * bytesPerValue), bytesPerValue)
+                m_RightBackVolumeChange = ConvertFromBigEndian16(rightBackVolumeBytes)
+                Dim rightBackPeakBytes() As Byte = SubArray(frameBytes, 2 + (6 * bytesPerValue), bytesPerValue)
+                m_RightBackPeakVolume = ConvertFromBigEndian16(rightBackPeakBytes)
                 If (flags And &H8) = &H8 Then
                     m_LeftBackAdjustmentType = RelativeVolumeAdjustmentType.Increment
                 Else
                     m_LeftBackAdjustmentType = RelativeVolumeAdjustmentType.Decrement
                 End If
-                Dim leftBackVolumeBytes() As Byte = Global.a.al(frameBytes, 2 + (5 * bytesPerValue), bytesPerValue)
-                m_LeftBackVolumeChange = Global.a.al(leftBackVolumeBytes)
-                Dim leftBackPeakBytes() As Byte = Global.a.al(frameBytes, 2 + (7 * bytesPerValue), bytesPerValue)
-                m_LeftBackPeakVolume = Global.a.al(leftBackPeakBytes)
+                Dim leftBackVolumeBytes() As Byte = SubArray(frameBytes, 2 + (5 * bytesPerValue), bytesPerValue)
+                m_LeftBackVolumeChange = ConvertFromBigEndian16(leftBackVolumeBytes)
+                Dim leftBackPeakBytes() As Byte = SubArray(frameBytes, 2 + (7 * bytesPerValue), bytesPerValue)
+                m_LeftBackPeakVolume = ConvertFromBigEndian16(leftBackPeakBytes)
                 ' Center is read only when the frame is longer than 18 bytes, at offsets 18
                 ' and 20.
                 If frameBytes.Length > (2 + (8 * bytesPerValue)) Then
@@ -143,10 +143,10 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
                     Else
                         m_CenterAdjustmentType = RelativeVolumeAdjustmentType.Decrement
                     End If
-                    Dim centerVolumeBytes() As Byte = Global.a.al(frameBytes, 2 + (8 * bytesPerValue), bytesPerValue)
-                    m_CenterVolumeChange = Global.a.al(centerVolumeBytes)
-                    Dim centerPeakBytes() As Byte = Global.a.al(frameBytes, 2 + (9 * bytesPerValue), bytesPerValue)
-                    m_CenterPeakVolume = Global.a.al(centerPeakBytes)
+                    Dim centerVolumeBytes() As Byte = SubArray(frameBytes, 2 + (8 * bytesPerValue), bytesPerValue)
+                    m_CenterVolumeChange = ConvertFromBigEndian16(centerVolumeBytes)
+                    Dim centerPeakBytes() As Byte = SubArray(frameBytes, 2 + (9 * bytesPerValue), bytesPerValue)
+                    m_CenterPeakVolume = ConvertFromBigEndian16(centerPeakBytes)
                     ' Bass is read only when the frame is longer than 22 bytes, at offsets 22
                     ' and 24. Channels that are not reached keep their zero field defaults.
                     If frameBytes.Length > (2 + (10 * bytesPerValue)) Then
@@ -155,10 +155,10 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
                         Else
                             m_BassAdjustmentType = RelativeVolumeAdjustmentType.Decrement
                         End If
-                        Dim bassVolumeBytes() As Byte = Global.a.al(frameBytes, 2 + (10 * bytesPerValue), bytesPerValue)
-                        m_BassVolumeChange = Global.a.al(bassVolumeBytes)
-                        Dim bassPeakBytes() As Byte = Global.a.al(frameBytes, 2 + (11 * bytesPerValue), bytesPerValue)
-                        m_BassPeakVolume = Global.a.al(bassPeakBytes)
+                        Dim bassVolumeBytes() As Byte = SubArray(frameBytes, 2 + (10 * bytesPerValue), bytesPerValue)
+                        m_BassVolumeChange = ConvertFromBigEndian16(bassVolumeBytes)
+                        Dim bassPeakBytes() As Byte = SubArray(frameBytes, 2 + (11 * bytesPerValue), bytesPerValue)
+                        m_BassPeakVolume = ConvertFromBigEndian16(bassPeakBytes)
                     End If
                 End If
             End If
@@ -232,20 +232,21 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
             ' back pair.
             .Write(flags)
             .Write(Me.m_BitsUsedForVolume)
-            ' BinaryWriter writes each Short as two little-endian bytes. All twelve values are
-            ' always written, giving 2 + 24 = 26 bytes even when fewer channels were read.
-            .Write(Me.m_RightVolumeChange)
-            .Write(Me.m_LeftVolumeChange)
-            .Write(Me.m_RightPeakVolume)
-            .Write(Me.m_LeftPeakVolume)
-            .Write(Me.m_RightBackVolumeChange)
-            .Write(Me.m_LeftBackVolumeChange)
-            .Write(Me.m_RightBackPeakVolume)
-            .Write(Me.m_LeftBackPeakVolume)
-            .Write(Me.m_CenterVolumeChange)
-            .Write(Me.m_CenterPeakVolume)
-            .Write(Me.m_BassVolumeChange)
-            .Write(Me.m_BassPeakVolume)
+            ' Each Short is written as two big-endian bytes, as the byte constructor reads it. All
+            ' twelve values are always written, giving 2 + 24 = 26 bytes even when fewer channels
+            ' were read.
+            .Write(wordToTwoBytes(Me.m_RightVolumeChange))
+            .Write(wordToTwoBytes(Me.m_LeftVolumeChange))
+            .Write(wordToTwoBytes(Me.m_RightPeakVolume))
+            .Write(wordToTwoBytes(Me.m_LeftPeakVolume))
+            .Write(wordToTwoBytes(Me.m_RightBackVolumeChange))
+            .Write(wordToTwoBytes(Me.m_LeftBackVolumeChange))
+            .Write(wordToTwoBytes(Me.m_RightBackPeakVolume))
+            .Write(wordToTwoBytes(Me.m_LeftBackPeakVolume))
+            .Write(wordToTwoBytes(Me.m_CenterVolumeChange))
+            .Write(wordToTwoBytes(Me.m_CenterPeakVolume))
+            .Write(wordToTwoBytes(Me.m_BassVolumeChange))
+            .Write(wordToTwoBytes(Me.m_BassPeakVolume))
         End With
         Return stream.ToArray()
     End Function

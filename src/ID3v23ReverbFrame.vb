@@ -8,7 +8,7 @@ Public Class ID3v23ReverbFrame : Inherits ID3v2Frame
 
 #Region "Private Constant Declarations (c)"
 
-    Private Const c_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23RelativeVolumeAdjustment
+    Private Const c_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23Reverb
     Private Const c_FrameID = "RVRB"
     Private Const c_FrameName = "Reverb"
     Private Const c_FrameDescription = "Reverberation settings"
@@ -52,10 +52,10 @@ Public Class ID3v23ReverbFrame : Inherits ID3v2Frame
         MyBase.New(c_FrameType, c_FrameID, c_FrameName, c_FrameDescription, c_TagVersion)
         ' Bytes 0-1 hold the left delay and bytes 2-3 the right delay. Bytes 4 to 11 map one
         ' to one onto the remaining fields.
-        Dim leftBytes As Byte() = Global.a.al(frameBytes, 0, 2)
-        Me.m_ReverbLeftMS = Global.a.al(leftBytes)
-        Dim rightBytes As Byte() = Global.a.al(frameBytes, 2, 2)
-        Me.m_ReverbRightMS = Global.a.al(rightBytes)
+        Dim leftBytes As Byte() = SubArray(frameBytes, 0, 2)
+        Me.m_ReverbLeftMS = ConvertFromBigEndian16(leftBytes)
+        Dim rightBytes As Byte() = SubArray(frameBytes, 2, 2)
+        Me.m_ReverbRightMS = ConvertFromBigEndian16(rightBytes)
         Me.m_ReverbBouncesLeft = frameBytes(4)
         Me.m_ReverbBouncesRight = frameBytes(5)
         Me.m_FeedbackLeftToLeft = frameBytes(6)
@@ -96,14 +96,14 @@ Public Class ID3v23ReverbFrame : Inherits ID3v2Frame
 
     ''' <summary>
     ''' Fields are written in the same order the byte constructor reads them. The delays pass
-    ''' through Global.a.al first rather than going to BinaryWriter as Short values.
+    ''' through wordToTwoBytes first, big-endian, rather than going to BinaryWriter as Short values.
     ''' </summary>
     Friend Overrides Function GetFrameBytes() As Byte()
         Dim stream As System.IO.MemoryStream = New IO.MemoryStream()
         Dim writer As System.IO.BinaryWriter = New IO.BinaryWriter(stream)
         With writer
-            .Write(Global.a.al(Me.m_ReverbLeftMS))
-            .Write(Global.a.al(Me.m_ReverbRightMS))
+            .Write(wordToTwoBytes(Me.m_ReverbLeftMS))
+            .Write(wordToTwoBytes(Me.m_ReverbRightMS))
             .Write(Me.m_ReverbBouncesLeft)
             .Write(Me.m_ReverbBouncesRight)
             .Write(Me.m_FeedbackLeftToLeft)

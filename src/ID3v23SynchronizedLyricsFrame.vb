@@ -21,7 +21,7 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
 #Region "Private Member Variable Declarations (m)"
 
     Private m_TextEncodingType As TextEncodingTypes
-    Private m_Language() As Char = Global.a.al()
+    Private m_Language() As Char = GetEmptyCharArray()
     Private m_PositionUnit As SynchronizedLyricsPositionUnits = _
      SynchronizedLyricsPositionUnits.Milliseconds
     Private m_ContentType As SynchronizedLyricsContentTypes = _
@@ -56,11 +56,11 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
         MyBase.New(c_FrameType, c_FrameID, c_FrameName, c_FrameDescription, c_TagVersion)
         Try
             Me.TextEncodingType = frameBytes(0)
-            Dim languageChars() As Char = Global.a.e().GetChars(frameBytes, 1, 3)
+            Dim languageChars() As Char = getISO88591Encoding().GetChars(frameBytes, 1, 3)
             ' A bad language code is only recorded, and parsing goes on with the position
             ' unit.
             Try
-                Me.Language = Global.a.al(Me, languageChars)
+                Me.Language = SetLanguage(Me, languageChars)
             Catch ex As ID3v2InvalidLanguageCodeException
                 Exceptions.Add(ex)
             End Try
@@ -70,9 +70,9 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
             Me.ContentType = frameBytes(5)
             ' The description runs from byte 6 to descriptionEnd. Lyrics begin after its
             ' terminator, whose width depends on the encoding.
-            Dim descriptionEnd As Integer = Global.a.al(frameBytes, 6, Me.m_TextEncodingType)
-            Me.m_Description = Global.a.al(Me, frameBytes, 6, descriptionEnd - 6, Me.TextEncodingType)
-            Me.m_SynchronizedLyrics = ParseSynchronizedLyrics(frameBytes, descriptionEnd + Global.a.al(Me.TextEncodingType))
+            Dim descriptionEnd As Integer = FindTextTerminatorIndex(frameBytes, 6, Me.m_TextEncodingType)
+            Me.m_Description = BytesToString(Me, frameBytes, 6, descriptionEnd - 6, Me.TextEncodingType)
+            Me.m_SynchronizedLyrics = ParseSynchronizedLyrics(frameBytes, descriptionEnd + GetTextTerminatorSize(Me.TextEncodingType))
         Catch ex As ID3TagException
             Exceptions.Add(ex)
         End Try
@@ -97,11 +97,11 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
         Select Case CType(Me.TextEncodingType, TextEncodingTypes)
             Case TextEncodingTypes.ISO88591
                 Do
-                    terminatorIndex = Array.IndexOf(frameBytes, Global.a.c(), position)
+                    terminatorIndex = Array.IndexOf(frameBytes, c_byteNull, position)
                     If terminatorIndex > -1 Then
-                        lyricText = New String(Global.a.e().GetChars(frameBytes, position, terminatorIndex - position))
-                        timeStampBytes = Global.a.al(frameBytes, terminatorIndex + 1, 4)
-                        timeStamp = Global.a.b(timeStampBytes)
+                        lyricText = New String(getISO88591Encoding().GetChars(frameBytes, position, terminatorIndex - position))
+                        timeStampBytes = SubArray(frameBytes, terminatorIndex + 1, 4)
+                        timeStamp = ConvertFromBigEndian32(timeStampBytes)
                         ' Skips the 1-byte terminator and the 4 position bytes:
                         ' terminatorIndex + 1 + 4.
                         position = terminatorIndex + 5
@@ -110,11 +110,11 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
                 Loop While terminatorIndex > -1
             Case TextEncodingTypes.Unicode
                 Do
-                    terminatorIndex = Global.a.c(frameBytes, position)
+                    terminatorIndex = FindTextTerminatorIndex(frameBytes, position, TextEncodingTypes.Unicode)
                     If terminatorIndex > -1 Then
-                        lyricText = Global.a.al(Me, frameBytes, position, terminatorIndex - position)
-                        timeStampBytes = Global.a.al(frameBytes, terminatorIndex + 2, 4)
-                        timeStamp = Global.a.b(timeStampBytes)
+                        lyricText = BytesToString(Me, frameBytes, position, terminatorIndex - position, TextEncodingTypes.Unicode)
+                        timeStampBytes = SubArray(frameBytes, terminatorIndex + 2, 4)
+                        timeStamp = ConvertFromBigEndian32(timeStampBytes)
                         ' Unicode entries end with a 2-byte terminator, so the step is
                         ' terminatorIndex + 2 + 4.
                         position = terminatorIndex + 6
@@ -142,7 +142,7 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
         Get
             ' Leading and trailing NUL characters are trimmed; the unset code reads back as an
             ' empty string.
-            If New String(Me.m_Language) <> New String(Global.a.al()) Then
+            If New String(Me.m_Language) <> New String(GetEmptyCharArray()) Then
                 Return New String(Me.m_Language).Trim(New [Char]() {ControlChars.NullChar})
             Else
                 Return String.Empty
@@ -154,7 +154,7 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
             If value.Length = 3 Then
                 Me.m_Language = value.ToCharArray(0, 3)
             ElseIf value = String.Empty Then
-                Me.m_Language = Global.a.al()
+                Me.m_Language = GetEmptyCharArray()
             Else
                 Throw New ID3v2InvalidLanguageCodeException(Me, value)
             End If
@@ -190,9 +190,9 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
     Friend Overrides Function GetFrameBytes() As Byte()
         Dim stream As System.IO.MemoryStream = New IO.MemoryStream()
         Dim writer As System.IO.BinaryWriter = New IO.BinaryWriter(stream)
-        Dim languageCode As String = Global.a.c(Me.Language)
-        Dim languageBytes() As Byte = Global.a.e().GetBytes(languageCode)
-        Dim descriptionBytes() As Byte = Global.a.al(Me, Me.Description, Me.TextEncodingType)
+        Dim languageCode As String = GetLanguageAsString(Me.Language)
+        Dim languageBytes() As Byte = getISO88591Encoding().GetBytes(languageCode)
+        Dim descriptionBytes() As Byte = StringToBytes(Me, Me.Description, Me.TextEncodingType)
         With writer
             .Write(CByte(Me.TextEncodingType))
             .Write(languageBytes)
@@ -205,8 +205,8 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
             For Each lyric As SynchronizedLyric In Me.m_SynchronizedLyrics
                 ' Lyrics that are not set are left out of the output entirely.
                 If lyric.IsSet = True Then
-                    Dim lyricBytes() As Byte = Global.a.al(Me, lyric.Lyric, Me.m_TextEncodingType)
-                    Dim positionBytes() As Byte = Global.a.al(lyric.Position.Value)
+                    Dim lyricBytes() As Byte = StringToBytes(Me, lyric.Lyric, Me.m_TextEncodingType)
+                    Dim positionBytes() As Byte = dwordToFourBytes(lyric.Position.Value)
                     .Write(lyricBytes)
                     .Write(positionBytes)
                 End If
@@ -220,7 +220,7 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
 #Region "Public Function Declaration(s) (f)"
 
     Public Overrides Function ToString() As String
-        Return String.Format("Description: {0}; TimeStamp Format: '{1}'; Content Type: '{2}'; Lyrics Markers: {3}; Language: {4}; Text Encoding: {5}", Global.a.b(Me.m_Description), Me.m_PositionUnit, Me.m_ContentType, Me.m_SynchronizedLyrics.Count, Global.a.b(Me.Language), Me.m_TextEncodingType)
+        Return String.Format("Description: {0}; TimeStamp Format: '{1}'; Content Type: '{2}'; Lyrics Markers: {3}; Language: {4}; Text Encoding: {5}", Me.m_Description.AsDisplayString(), Me.m_PositionUnit, Me.m_ContentType, Me.m_SynchronizedLyrics.Count, Me.Language.AsDisplayString(), Me.m_TextEncodingType)
     End Function
 
 #End Region

@@ -22,6 +22,8 @@ Public Class ID3v23UniqueFileIDFrame
 
    Public Sub New(ByVal ownerIdentifier As String, ByVal identifierBytes As Byte())
       MyBase.New(_frameType, _frameID, _tagVersion)
+      Me.OwnerIdentifier = ownerIdentifier
+      Me.Identifier = identifierBytes
    End Sub
 
 End Class ' ID3v23UniqueFileIDFrame

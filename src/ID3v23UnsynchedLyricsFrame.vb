@@ -21,6 +21,7 @@ Public Class ID3v23UnsynchedLyricsFrame
 
    Public Sub New(ByVal unsynchedLyrics As String)
       MyBase.New(_frameType, _frameID, _tagVersion, TextEncodingTypes.ISO88591)
+      Me.UnsynchedLyrics = unsynchedLyrics
    End Sub
 
 End Class ' ID3v23UnsynchedLyricsFrame

@@ -86,8 +86,8 @@ Public MustInherit Class ID3v2BeatsPerMinuteFrame
 #Region "Public Methods"
 
 	Public Overrides Function ToString() As String
-		' An unset BPM prints through NullableToString instead of failing on a missing value.
-		Return String.Format("{0}: {1}; Text Encoding: {2}", FrameName, NullableToString(mbpm), TextEncodingType)
+		' An unset BPM prints through AsDisplayString instead of failing on a missing value.
+		Return String.Format("{0}: {1}; Text Encoding: {2}", FrameName, mbpm.AsDisplayString(), TextEncodingType)
 	End Function
 
 #End Region

@@ -58,7 +58,7 @@ Public MustInherit Class ID3v2CommentsFrame
 		Dim strFormat As String = "Comments: {0}; Description: {1}; Language: {2}; Text Encoding: {3}"
 		' Missing values print as empty, for example "Comments: Nice; Description: ; Language:
 		' ...".
-		Return String.Format(strFormat, NullToEmpty(Text), NullToEmpty(Description), NullToEmpty(Language), TextEncodingType)
+		Return String.Format(strFormat, Text.AsDisplayString(), Description.AsDisplayString(), Language.AsDisplayString(), TextEncodingType)
 	End Function
 
 #End Region

@@ -24,6 +24,28 @@ Public MustInherit Class ID3v2DurationHoursMinutesFrame
 
   End Sub
 
+  ''' <summary>
+  ''' Reads the "H:M" text that SetText writes. Other text is recorded as invalid frame data and
+  ''' leaves the duration zero.
+  ''' </summary>
+  Protected Sub New(ByVal frameType As ID3v2FrameTypes, _
+                    ByVal frameID As String, _
+                    ByVal tagVersion As ID3v2TagVersions, _
+                    ByVal frameBytes() As Byte)
+
+    MyBase.New(frameType, frameID, DURATION_HOURS_MINUTES_FRAME_NAME, DURATION_HOURS_MINUTES_DESCRIPTION, tagVersion, frameBytes)
+
+    Dim hoursAndMinutes() As String = Text.Split(":"c)
+    Dim hours As Integer
+    Dim minutes As Integer
+    If hoursAndMinutes.Length = 2 AndAlso Integer.TryParse(hoursAndMinutes(0), hours) AndAlso Integer.TryParse(hoursAndMinutes(1), minutes) Then
+      m_duration = New TimeSpan(hours, minutes, 0)
+    Else
+      Exceptions.Add(New ID3v2InvalidFrameDataException(Me))
+    End If
+
+  End Sub
+
   Protected Sub New(ByVal frameType As ID3v2FrameTypes, _
                     ByVal frameID As String, _
                     ByVal tagVersion As ID3v2TagVersions, _

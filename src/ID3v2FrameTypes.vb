@@ -263,7 +263,7 @@ Public MustInherit Class ID3v2Frame
             Case ID3v2FrameTypes.ID3v23OriginalArtist, ID3v2FrameTypes.ID3v22OriginalArtist
 
 
-                Return CommonID3v2FrameTypes.OriginalAlbum
+                Return CommonID3v2FrameTypes.OriginalArtist
 
             Case ID3v2FrameTypes.ID3v23OriginalYear, ID3v2FrameTypes.ID3v22OriginalYear
 
@@ -506,7 +506,7 @@ Public Class ID3v23ComposersFrame
     ''' With no encoding given, the frame starts as ASCII.
     ''' </summary>
     Public Sub New()
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, TextEncodingTypes.Ascii)
+        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, TextEncodingTypes.ISO88591)
     End Sub
 
     Public Sub New(ByVal textEncodingType As TextEncodingTypes)
@@ -999,7 +999,7 @@ Public Class ID3v23FileOwnerFrame
     Public Sub New(ByVal fileOwner As String)
         ' The string constructor always starts with ASCII encoding. Change TextEncodingType
         ' for text that ASCII cannot hold.
-        MyBase.New(m_FrameType, m_FrameID, m_FrameName, m_FrameDescription, m_TagVersion, TextEncodingTypes.Ascii)
+        MyBase.New(m_FrameType, m_FrameID, m_FrameName, m_FrameDescription, m_TagVersion, TextEncodingTypes.ISO88591)
         Me.Text = fileOwner
     End Sub
 #End Region
@@ -1084,7 +1084,7 @@ Public MustInherit Class ID3v2TextEncodingFrame
 
 
                 ' Offset 1 skips the encoding byte.
-                frameText = FrameIO.MakeString(Me, frameBytes, 1, teType)
+                frameText = BytesToString(Me, frameBytes, 1, teType)
 
 
             Catch iube As ID3v2InvalidUnicodeByteOrderException
@@ -1106,7 +1106,7 @@ Public MustInherit Class ID3v2TextEncodingFrame
                 Exceptions.Add(ise)
                 ' An unknown encoding is retried as ASCII. This retry is outside the Try, so
                 ' an exception from it leaves the constructor.
-                frameText = FrameIO.MakeString(Me, frameBytes, 1, TextEncodingTypes.Ascii)
+                frameText = BytesToString(Me, frameBytes, 1, TextEncodingTypes.ISO88591)
 
             End Try
             ' Trim nulls from end, if any
@@ -1144,7 +1144,7 @@ Public MustInherit Class ID3v2TextEncodingFrame
 #Region "Methods"
 
     Public Overrides Function ToString() As String
-        Return String.Format("{0}: {1}; Text Encoding: {2}", FrameName, FrameIO.MakeString(Me.Text), Me.m_TextEncoding.ToString())
+        Return String.Format("{0}: {1}; Text Encoding: {2}", FrameName, Me.Text.AsDisplayString(), Me.m_TextEncoding.ToString())
     End Function
 
 
@@ -1159,7 +1159,7 @@ Public MustInherit Class ID3v2TextEncodingFrame
         Dim bw As BinaryWriter = New BinaryWriter(m)
         ' The text bytes are produced before anything is written, so the stream holds no
         ' partial frame if GetTextBytes throws.
-        Dim textBytes As Byte() = FrameIO.GetTextBytes(Me, Me.Text, Me.TextEncodingType)
+        Dim textBytes As Byte() = StringToBytesNoTerminator(Me, Me.Text, Me.TextEncodingType)
 
 
         With bw

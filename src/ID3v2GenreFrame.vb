@@ -212,7 +212,7 @@ Public MustInherit Class ID3v2GenreFrame
   Public Overrides Function ToString() As String
 
     Return String.Format("Genre: {0}; Remix: {1}; Cover: {2}; Text Encoding: {3}", _
-                         CommonFrameMethods.StripZeroBytes(m_genre), _
+                         StripZeroBytes(m_genre), _
                          m_remix, _
                          m_cover, _
                          TextEncodingType)

@@ -47,9 +47,9 @@ Public MustInherit Class ID3v2OriginalYearFrame
             Return Me.m_originalYear
         End Get
         Set(ByVal Value As Nullable(Of Short))
-            ' A value that fails IsValid throws before anything is stored, so both the year and
+            ' A value that fails IsValidYear throws before anything is stored, so both the year and
             ' the text keep their previous values.
-            If Value.IsValid Then
+            If Value.IsValidYear Then
                 Me.m_originalYear = Value
                 ' The text is kept in step with the field so that the frame writes the new year.
                 Me.Text = Value.ToString
@@ -65,7 +65,7 @@ Public MustInherit Class ID3v2OriginalYearFrame
     Public Overrides Function ToString() As String
         Return String.Format("{0}: {1}; Text Encoding: {2}", _
                              Me.FrameName, _
-                             Me.m_originalYear.ToStringOrNull, _
+                             Me.m_originalYear.AsDisplayString, _
                              Me.TextEncodingType)
     End Function
 #End Region

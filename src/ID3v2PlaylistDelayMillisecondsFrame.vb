@@ -84,7 +84,7 @@ Public MustInherit Class ID3v2PlaylistDelayMillisecondsFrame
     Public Overrides Function ToString() As String
         Return String.Format("{0}: {1:#,##0}; Text Encoding: {2}", _
                              Me.FrameName, _
-                             Me.m_playlistDelayMilliseconds.ToStringOrNull, _
+                             Me.m_playlistDelayMilliseconds.AsDisplayString, _
                              Me.TextEncodingType)
     End Function
 #End Region

@@ -164,7 +164,7 @@ Public Class ID3v2Tag
 
         ' create memorystream and binary reader for reading frame data
         Dim ms As MemoryStream = New MemoryStream(raw_bytes)
-        Dim br As BinaryReader = New BinaryReader(ms, GetFrameEncoding())
+        Dim br As BinaryReader = New BinaryReader(ms, getISO88591Encoding())
 
         ' initialize holder strings
         Dim frame_id As String = String.Empty
@@ -316,7 +316,7 @@ Public Class ID3v2Tag
                 Dim extheader_size_arr() As Byte = reader.ReadBytes(4)
 
                 ' convert the extended header size to an int
-                Dim extheader_size As Integer = BytesToDwordUnsigned(extheader_size_arr)
+                Dim extheader_size As Integer = ConvertFromBigEndian32(extheader_size_arr)
 
                 ' the extended header has to fit inside the tag
                 If extheader_size < 0 OrElse extheader_size > decodeID3v2Size(size_bytes) - 4 Then
@@ -351,7 +351,7 @@ Public Class ID3v2Tag
 
         ' create memorystream and binary reader for reading frame data
         Dim ms As MemoryStream = New MemoryStream(raw_bytes)
-        Dim br As BinaryReader = New BinaryReader(ms, GetFrameEncoding())
+        Dim br As BinaryReader = New BinaryReader(ms, getISO88591Encoding())
 
         ' initialize holder strings
         Dim frame_id As String = String.Empty
@@ -379,7 +379,7 @@ Public Class ID3v2Tag
                 Dim frame_size_arr() As Byte = br.ReadBytes(4)
 
                 ' decode the frame size
-                frame_size = BytesToDwordUnsigned(frame_size_arr)
+                frame_size = ConvertFromBigEndian32(frame_size_arr)
 
                 ' read two-byte frame flag
                 frame_flag_byte_1 = br.ReadByte()
@@ -890,7 +890,7 @@ Public Class ID3v2Tag
             If Not frame Is Nothing Then
                 frame.IsCover = value
             Else
-                Dim newframe As ID3v23GenreFrame = New ID3v23GenreFrame(TextEncodingTypes.ISO_8859_1)
+                Dim newframe As ID3v2GenreFrame = newGenreFrame()
                 newframe.IsCover = value
                 m_frames.Add(newframe)
             End If
@@ -917,7 +917,7 @@ Public Class ID3v2Tag
             If Not frame Is Nothing Then
                 frame.IsRemix = value
             Else
-                Dim newframe As ID3v23GenreFrame = New ID3v23GenreFrame(TextEncodingTypes.ISO_8859_1)
+                Dim newframe As ID3v2GenreFrame = newGenreFrame()
                 newframe.IsRemix = value
                 m_frames.Add(newframe)
             End If
@@ -949,7 +949,7 @@ Public Class ID3v2Tag
                 frame.Genre = value
             Else ' genre frame does not exist
                 If value <> String.Empty Then 'only add if not empty
-                    Dim newframe As ID3v23GenreFrame = New ID3v23GenreFrame(TextEncodingTypes.ISO_8859_1)
+                    Dim newframe As ID3v2GenreFrame = newGenreFrame()
                     newframe.Genre = value
                     m_frames.Add(newframe)
                 End If
@@ -1407,8 +1407,8 @@ Public Class ID3v2Tag
 
         ' open the file for read and write
         Dim fs As FileStream = New FileStream(m_file_path, FileMode.Open, FileAccess.ReadWrite)
-        Dim br As BinaryReader = New BinaryReader(fs, GetFrameEncoding())
-        Dim bw As BinaryWriter = New BinaryWriter(fs, GetFrameEncoding())
+        Dim br As BinaryReader = New BinaryReader(fs, getISO88591Encoding())
+        Dim bw As BinaryWriter = New BinaryWriter(fs, getISO88591Encoding())
 
         ' set position to end of existing tag
         fs.Position = m_tagend_offset
@@ -1462,7 +1462,7 @@ Public Class ID3v2Tag
                 Dim rawtagbytes() As Byte = frame.GetFrameBytes()
 
                 ' convert the frameid to bytes
-                Dim frameidbytes() As Byte = GetFrameEncoding().GetBytes(frame.FrameID)
+                Dim frameidbytes() As Byte = getISO88591Encoding().GetBytes(frame.FrameID)
 
                 ' write the frameid
                 bw.Write(frameidbytes)
@@ -1514,7 +1514,7 @@ Public Class ID3v2Tag
                 Dim rawtagbytes() As Byte = frame.GetFrameBytes()
 
                 ' convert the frameid to bytes
-                Dim frameidbytes() As Byte = GetFrameEncoding().GetBytes(frame.FrameID)
+                Dim frameidbytes() As Byte = getISO88591Encoding().GetBytes(frame.FrameID)
 
                 ' write the frameid
                 bw.Write(frameidbytes)
@@ -1719,7 +1719,7 @@ Public Class ID3v2Tag
 
         ' open the file for read and write
         Dim fs As FileStream = New FileStream(m_file_path, FileMode.Open, FileAccess.ReadWrite)
-        Dim bw As BinaryWriter = New BinaryWriter(fs, GetFrameEncoding())
+        Dim bw As BinaryWriter = New BinaryWriter(fs, getISO88591Encoding())
 
         ' get length of tag and padding, based on current start location of tag
         ' note:  10 is the length of the tag header
@@ -1739,7 +1739,7 @@ Public Class ID3v2Tag
                 lengthbytes = 10 + tagBytes.Length + paddingbytes ' remember the Private Const throughout for other cases...
 
                 ' first of all, create a binary reader to read the image data
-                Dim br As BinaryReader = New BinaryReader(fs, GetFrameEncoding())
+                Dim br As BinaryReader = New BinaryReader(fs, getISO88591Encoding())
 
                 ' position for reading
                 fs.Position = Me.m_tagend_offset
@@ -1774,7 +1774,7 @@ Public Class ID3v2Tag
                 lengthbytes = 10 + tagBytes.Length + paddingbytes ' remember the Private Const throughout for other cases...
 
                 ' first of all, create a binary reader to read the image data
-                Dim br As BinaryReader = New BinaryReader(fs, GetFrameEncoding())
+                Dim br As BinaryReader = New BinaryReader(fs, getISO88591Encoding())
 
                 ' position for reading
                 fs.Position = Me.m_tagend_offset
@@ -1894,6 +1894,22 @@ Public Class ID3v2Tag
 #End Region
 
 #Region " ___ Private Methods ___ "
+
+    ''' <summary>
+    ''' A new genre frame of the tag's version.
+    ''' </summary>
+    Private Function newGenreFrame() As ID3v2GenreFrame
+
+        Select Case Version
+            Case ID3v2TagVersions.ID3v23
+                Return New ID3v23GenreFrame(TextEncodingTypes.ISO88591)
+            Case ID3v2TagVersions.ID3v22
+                Return New ID3v22GenreFrame(TextEncodingTypes.ISO88591)
+            Case Else
+                Throw New InvalidEnumerationException(Version)
+        End Select
+
+    End Function
 
     Private Function getGenreFrame() As ID3v2GenreFrame
 

@@ -61,14 +61,14 @@ Public MustInherit Class ID3v2TextEncodingDescFrame
 			' Drops the encoding byte. The rest holds the description followed by the text.
 			Dim subBytes As Byte() = SubArray(frameBytes, 1)
 
-			'Now that the frame data has been segmented into sub data, a ID3v2Segment class will help in converting
+			'Now that the frame data has been segmented into sub data, a DescTextPair will help in converting
 			'the sub data into typed values.
-			Dim segments As ID3v2Segment = BytesToString(Me, subBytes, encodingType)
+			Dim segments As DescTextPair = SetDescriptionAndText(Me, subBytes, encodingType)
 
 			With Me
 
-				.Description = segments.value1
-				.Text = segments.value2
+				.Description = segments.Description
+				.Text = segments.Text
 
 			End With
 		Catch exc As ID3TagException

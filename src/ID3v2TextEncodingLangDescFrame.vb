@@ -43,21 +43,21 @@ Public MustInherit Class ID3v2TextEncodingLangDescFrame
          Me.TextEncodingType = encodingType
 
          ' Get language from the next three bytes in array.
-         Dim languageBytes As Char() = ID3Encoding.ISO88591.GetChars(frameBytes, 1, 3)
+         Dim languageBytes As Char() = getISO88591Encoding().GetChars(frameBytes, 1, 3)
          Dim language As String
 
          ' A bad language code is not fatal: language becomes empty and description and text are
          ' still parsed.
          Try
-            language = ID3v2Utils.SetLanguage(Me, languageBytes)
+            language = SetLanguage(Me, languageBytes)
          Catch ex As ID3v2InvalidLanguageCodeException
             language = String.Empty
             Me.Exceptions.Add(ex)
          End Try
 
          ' Get description and text from remaining bytes in array.
-         Dim descriptionAndTextBytes As Byte() = ID3v2Utils.SubArray(frameBytes, 4)
-         Dim descAndText As DescTextPair = ID3v2Utils.SetDescriptionAndText(Me, _
+         Dim descriptionAndTextBytes As Byte() = SubArray(frameBytes, 4)
+         Dim descAndText As DescTextPair = SetDescriptionAndText(Me, _
             descriptionAndTextBytes, encodingType)
 
          ' Store the description and text.
@@ -84,8 +84,8 @@ Public MustInherit Class ID3v2TextEncodingLangDescFrame
 
    Public Overrides Function ToString() As String
       Dim toStr As String = String.Format("Text: {0}; Description: {1}; Language: {2}; Text Encoding: {3}", _
-            ID3Util.ToStr(Me.Text), ID3Util.ToStr(Me._description), _
-            ID3Util.ToStr(Me.Language), Me.TextEncodingType)
+            Me.Text.AsDisplayString(), Me._description.AsDisplayString(), _
+            Me.Language.AsDisplayString(), Me.TextEncodingType)
 
       Return toStr
    End Function
@@ -101,11 +101,11 @@ Public MustInherit Class ID3v2TextEncodingLangDescFrame
 
       ' The parser reads exactly three language bytes, so this string must encode to three
       ' ISO-8859-1 bytes or later offsets shift.
-      Dim languageStr As String = ID3v2Utils.GetLanguageAsString(Me.Language)
+      Dim languageStr As String = GetLanguageAsString(Me.Language)
 
-      Dim languageCodeBytes As Byte() = ID3Encoding.ISO88591.GetBytes(languageStr)
-      Dim descriptionBytes As Byte() = ID3v2Utils.GetDescriptionBytes(Me, Me.Description, Me.TextEncodingType)
-      Dim textBytes As Byte() = ID3v2Utils.SetTextEncodingTypeAndBytes(Me, Me.Text, Me.TextEncodingType)
+      Dim languageCodeBytes As Byte() = getISO88591Encoding().GetBytes(languageStr)
+      Dim descriptionBytes As Byte() = StringToBytes(Me, Me.Description, Me.TextEncodingType)
+      Dim textBytes As Byte() = StringToBytesNoTerminator(Me, Me.Text, Me.TextEncodingType)
 
       With writer
          .Write(CByte(Me.TextEncodingType))

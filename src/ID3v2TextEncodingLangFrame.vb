@@ -27,10 +27,10 @@ Public MustInherit Class ID3v2TextEncodingLangFrame : Inherits _
         ' Byte 0 is the encoding, bytes 1-3 are the language, and the text starts at byte 4.
         Dim encodingType As TextEncodingTypes = frameBytes(0)
         Me.TextEncodingType = encodingType
-        Dim languageChars() As Char = Global.a.e().GetChars(frameBytes, 1, 3)
+        Dim languageChars() As Char = getISO88591Encoding().GetChars(frameBytes, 1, 3)
         Dim languageCode As String
         Try
-            languageCode = Global.a.al(Me, languageChars)
+            languageCode = SetLanguage(Me, languageChars)
         Catch ex As ID3v2InvalidLanguageCodeException
             ' A bad language code is recorded and replaced by an empty one, so the text is
             ' still read.
@@ -38,7 +38,7 @@ Public MustInherit Class ID3v2TextEncodingLangFrame : Inherits _
             Exceptions.Add(ex)
         End Try
         Try
-            Dim frameText As String = Global.a.al(Me, frameBytes, 4, encodingType)
+            Dim frameText As String = BytesToString(Me, frameBytes, 4, encodingType)
             ' Language and Text are set only after the text decodes; on ID3TagException
             ' neither is assigned.
             With Me
@@ -56,7 +56,7 @@ Public MustInherit Class ID3v2TextEncodingLangFrame : Inherits _
 
     Public Property Language() As String
         Get
-            If New String(Me.m_Language) <> New String(Global.a.al()) Then
+            If New String(Me.m_Language) <> New String(GetEmptyCharArray()) Then
                 Return New String(Me.m_Language).Trim(New [Char]() {ControlChars.NullChar})
             Else
                 Return String.Empty
@@ -68,7 +68,7 @@ Public MustInherit Class ID3v2TextEncodingLangFrame : Inherits _
             If value.Length = 3 Then
                 Me.m_Language = value.ToCharArray(0, 3)
             ElseIf value = String.Empty Then
-                Me.m_Language = Global.a.al()
+                Me.m_Language = GetEmptyCharArray()
             Else
                 Throw New ID3v2InvalidLanguageCodeException(Me, value)
             End If
@@ -80,7 +80,7 @@ Public MustInherit Class ID3v2TextEncodingLangFrame : Inherits _
 #Region "Public Function Declaration(s) (f)"
 
     Public Overrides Function ToString() As String
-        Return String.Format("{0}: {1}; Language: {2}; Text Encoding: {3}", Me.FrameName, Global.a.b(Me.Text), Global.a.b(Me.Language), Me.TextEncodingType)
+        Return String.Format("{0}: {1}; Language: {2}; Text Encoding: {3}", Me.FrameName, Me.Text.AsDisplayString(), Me.Language.AsDisplayString(), Me.TextEncodingType)
     End Function
 
 #End Region
@@ -90,7 +90,7 @@ Public MustInherit Class ID3v2TextEncodingLangFrame : Inherits _
     Friend Overrides Function GetFrameBytes() As Byte()
         Dim stream As System.IO.MemoryStream = New IO.MemoryStream()
         Dim writer As System.IO.BinaryWriter = New IO.BinaryWriter(stream)
-        Dim textBytes() As Byte = Global.a.b(Me, Me.Text, Me.TextEncodingType)
+        Dim textBytes() As Byte = StringToBytesNoTerminator(Me, Me.Text, Me.TextEncodingType)
         With writer
             .Write(CByte(Me.TextEncodingType))
             ' BinaryWriter encodes Char arrays with its own encoding, UTF-8 by default, so

@@ -23,7 +23,7 @@ Public MustInherit Class ID3v2TextFrame
       MyBase.New(frameType, frameID, frameName, frameDescription, tagVersion)
 
       ' Always ISO-8859-1 with no leading encoding byte. Each byte becomes one character.
-      Me.Text = New String(ID3Encoding.ISO88591.GetChars(frameBytes))
+      Me.Text = New String(getISO88591Encoding().GetChars(frameBytes))
 
    End Sub
 
@@ -39,7 +39,7 @@ Public MustInherit Class ID3v2TextFrame
    Friend Overrides Function GetFrameBytes() As Byte()
       ' Mirrors the constructor: ISO-8859-1 with no encoding byte. Other encodings are handled by
       ' subclasses overriding this.
-      Dim byteBuf As Byte() = ID3Encoding.ISO88591.GetBytes(Me._text)
+      Dim byteBuf As Byte() = getISO88591Encoding().GetBytes(Me._text)
       Return byteBuf
    End Function
 
@@ -52,7 +52,7 @@ Public MustInherit Class ID3v2TextFrame
    End Property
 
    Public Overrides Function ToString() As String
-      Return String.Format("Text: {0}", ID3Util.ToStr(Me._text))
+      Return String.Format("Text: {0}", Me._text.AsDisplayString())
    End Function
 
 End Class

@@ -39,22 +39,22 @@ Public MustInherit Class ID3v2UserDefinedWebAddressFrame
     TextEncodingType = frameTextEncoding
 
     Try
-      Dim textBytes() As Byte = Utility.GetRemainingBytes(frameBytes, 1)
+      Dim textBytes() As Byte = SubArray(frameBytes, 1)
 
       Select Case frameTextEncoding
         Case TextEncodingTypes.ISO88591
           ' A leading zero byte means the description is empty, so the address starts at index 1
           ' and trailing nulls are dropped.
           If textBytes(0) = 0 Then
-            Text = Utility.GetString(Me, textBytes, 1, frameTextEncoding).TrimEnd(ControlChars.NullChar)
+            Text = BytesToString(Me, textBytes, 1, frameTextEncoding).TrimEnd(ControlChars.NullChar)
           Else
             ' The description ends at the first null byte and the address is everything after it.
             ' For example, "ab", 0, "url" gives terminator 2, description "ab", and 3 address
             ' bytes from index 3.
-            Dim terminatorIndex As Integer = Array.IndexOf(textBytes, Utility.NullByte)
+            Dim terminatorIndex As Integer = Array.IndexOf(textBytes, c_byteNull)
             If terminatorIndex > -1 Then
-              Description = Utility.GetString(Me, textBytes, 0, terminatorIndex, frameTextEncoding)
-              Text = New String(Utility.ISO88591Encoding.GetChars(textBytes, terminatorIndex + 1, textBytes.Length - terminatorIndex - 1))
+              Description = BytesToString(Me, textBytes, 0, terminatorIndex, frameTextEncoding)
+              Text = New String(getISO88591Encoding().GetChars(textBytes, terminatorIndex + 1, textBytes.Length - terminatorIndex - 1))
             Else
               Throw New ID3v2InvalidFrameDataException(Me)
             End If
@@ -63,13 +63,13 @@ Public MustInherit Class ID3v2UserDefinedWebAddressFrame
         Case TextEncodingTypes.Unicode
           ' Two leading zero bytes mean an empty description in the two-byte encoding.
           If textBytes(0) = 0 And textBytes(1) = 0 Then
-            Text = Utility.GetString(Me, textBytes, 2, frameTextEncoding)
+            Text = BytesToString(Me, textBytes, 2, frameTextEncoding)
           Else
-            Dim terminatorIndex As Integer = Utility.IndexOfUnicodeTerminator(textBytes, 0)
+            Dim terminatorIndex As Integer = FindTextTerminatorIndex(textBytes, 0, TextEncodingTypes.Unicode)
             If terminatorIndex > -1 Then
-              Description = Utility.GetString(Me, textBytes, 0, terminatorIndex, frameTextEncoding)
+              Description = BytesToString(Me, textBytes, 0, terminatorIndex, frameTextEncoding)
               ' The terminator is two bytes wide, so the address starts 2 bytes after it.
-              Text = New String(Utility.ISO88591Encoding.GetChars(textBytes, terminatorIndex + 2, textBytes.Length - terminatorIndex - 2))
+              Text = New String(getISO88591Encoding().GetChars(textBytes, terminatorIndex + 2, textBytes.Length - terminatorIndex - 2))
             Else
               Throw New ID3v2InvalidFrameDataException(Me)
             End If
@@ -113,7 +113,7 @@ Public MustInherit Class ID3v2UserDefinedWebAddressFrame
 #End Region
 
   Public Overrides Function ToString() As String
-    Return String.Format("{0}: {1}; Description: {2}; Text Encoding: {3}", FrameName, Utility.ToDisplayString(Text), Utility.ToDisplayString(Description), TextEncodingType)
+    Return String.Format("{0}: {1}; Description: {2}; Text Encoding: {3}", FrameName, Text.AsDisplayString(), Description.AsDisplayString(), TextEncodingType)
   End Function
 
   Friend Overrides Function GetFrameBytes() As Byte()
@@ -122,8 +122,8 @@ Public MustInherit Class ID3v2UserDefinedWebAddressFrame
 
     ' The written order matches the parse: encoding byte, null-terminated description, then the
     ' unterminated address.
-    Dim descriptionBytes() As Byte = Utility.GetTerminatedStringBytes(Me, Description, TextEncodingType)
-    Dim webAddressBytes() As Byte = Utility.GetStringBytes(Me, Text, TextEncodingType)
+    Dim descriptionBytes() As Byte = StringToBytes(Me, Description, TextEncodingType)
+    Dim webAddressBytes() As Byte = StringToBytesNoTerminator(Me, Text, TextEncodingTypes.ISO88591)
 
     With frameBinaryWriter
       .Write(CByte(TextEncodingType))

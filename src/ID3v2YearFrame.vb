@@ -21,7 +21,7 @@ Public MustInherit Class ID3v2YearFrame
     ' Format and overflow errors from the stored text are recorded in Exceptions rather than
     ' thrown.
     Try
-      parsedYear = Utility.ParseYear(Text)
+      parsedYear = ToNullableShort(Text)
     Catch ex As FormatException
       Exceptions.Add(New ID3YearFormatException(Me, Text))
     Catch ex As OverflowException
@@ -56,7 +56,7 @@ Public MustInherit Class ID3v2YearFrame
       Return _year
     End Get
     Set(ByVal value As Short?)
-      If Utility.IsValidYear(value) Then
+      If value.IsValidYear Then
         _year = value
         ' Text is kept in step with _year, so the written frame shows the validated value.
         Text = value.ToString()
@@ -69,7 +69,7 @@ Public MustInherit Class ID3v2YearFrame
 #End Region
 
   Public Overrides Function ToString() As String
-    Return String.Format("{0}: {1}; Text Encoding: {2}", FrameName, Utility.GetYearString(_year), TextEncodingType)
+    Return String.Format("{0}: {1}; Text Encoding: {2}", FrameName, _year.AsDisplayString(), TextEncodingType)
   End Function
 
 End Class

@@ -436,7 +436,7 @@ Public Class MPEGFrameInfo
     End Function
 
     Private Shared Function GetEmphasis(ByVal header4 As Byte) As EmphasisTypes
-        Select Case GetBitwiseNumber(header4, 1, 2)
+        Select Case GetBitwiseNumber(header4, 0, 2)
             Case 0 : Return EmphasisTypes.None
             Case 1 : Return EmphasisTypes.Emphasis5015ms
             Case 2 : Return EmphasisTypes.None

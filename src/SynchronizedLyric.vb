@@ -89,7 +89,7 @@ Public Class SynchronizedLyric
     End Property
 
     Public Overrides Function ToString() As String
-        Return String.Format("Position: {0}; Lyric: {1}", Strings.GetString(d_Position), Strings.GetString(d_Lyric))
+        Return String.Format("Position: {0}; Lyric: {1}", d_Position.AsDisplayString(), d_Lyric.AsDisplayString())
     End Function
 End Class
 

@@ -115,7 +115,7 @@ Public Class UltraID3
         Dim v2TagLength As Long
         Try
             mp3FileStream = New FileStream(vFileName, FileMode.Open, FileAccess.Read)
-            mp3BinaryReader = New BinaryReader(mp3FileStream, ID3Globals.ISO_8859_1)
+            mp3BinaryReader = New BinaryReader(mp3FileStream, getISO88591Encoding())
             ' Size stays Nothing until a Read has reached this point.
             vFileSize = mp3BinaryReader.BaseStream.Length
 
@@ -138,7 +138,7 @@ Public Class UltraID3
             mp3BinaryReader.BaseStream.Position = frameStartOffset
             ' The v1 tag size is passed in so the frame reader can account for the v1 tag when
             ' parsing.
-            vFirstFrameInfo = New MPEGFrameInfo(mp3BinaryReader, ID3v1.TagSize)
+            vFirstFrameInfo = New MPEGFrameInfo(mp3BinaryReader, ID3v1.GetTagSize())
             ' GetMPEGTrackInfo starts its frame walk from this index, so Read must run before
             ' it.
             vFrameIndex = vFirstFrameInfo.FirstAudioFrameIndex
@@ -744,10 +744,10 @@ Public Class UltraID3
     ''' </summary>
     Public Function GetMPEGTrackInfo() As MPEGTrackInfo
         Dim file As New FileStream(vFileName, FileMode.Open, FileAccess.Read)
-        Dim reader As New BinaryReader(file, ID3Globals.ISO_8859_1)
+        Dim reader As New BinaryReader(file, getISO88591Encoding())
 
         Dim startOffset As Long = Me.vFrameIndex
-        Dim length As Long = MPEGFrameInfo.GetAudioDataLength(reader.BaseStream.Length, Me.vFrameIndex, Me.ID3v1.TagSize)
+        Dim length As Long = MPEGFrameInfo.GetAudioDataLength(reader.BaseStream.Length, Me.vFrameIndex, Me.ID3v1.GetTagSize())
         Dim endOffset As Long = Me.vFrameIndex + length
         Dim frameInfo As MPEGFrameInfo
         Dim frameCount As Long = 0
