@@ -51,15 +51,18 @@ Public Class GenreInfoCollection
         End Get
     End Property
 
+    ''' <summary>
+    ''' A listed genre, or UnknownID3v1GenreNum for no genre.
+    ''' </summary>
     Public Shared Function IsValidGenre(ByVal genreNum As Byte) As Boolean
-        Return genreNum < GenreNames.Length
+        Return genreNum < GenreNames.Length OrElse genreNum = UnknownID3v1GenreNum
     End Function
 
     ''' <summary>
     ''' Gives an empty string for a number outside the list.
     ''' </summary>
     Public Shared Function GetGenreName(ByVal genreNum As Byte) As String
-        If IsValidGenre(genreNum) Then
+        If genreNum < GenreNames.Length Then
             Return GenreNames(genreNum)
         Else
             Return String.Empty

@@ -80,12 +80,12 @@ Public Class ID3v23GeneralEncapsulatedObjectFrame
 		TextEncodingType = encodingType
 
 		Try
-			' The MIME type ends at the first single zero byte after index 1, whatever the
-			' encoding. Example: 00 'image/png' 00 gives index 10, so nine bytes are decoded
+			' The MIME type is ISO-8859-1 and ends at the first zero byte after index 1, whatever
+			' the encoding. Example: 00 'image/png' 00 gives index 10, so nine bytes are decoded
 			' and the file name starts at 11.
 			Dim endOfMimeTypeIndex As Integer = Array.IndexOf(theFrameBytes, c_byteNull, 1)
 
-			_mimeType = BytesToString(Me, theFrameBytes, 1, endOfMimeTypeIndex - 1, encodingType)
+			_mimeType = BytesToString(Me, theFrameBytes, 1, endOfMimeTypeIndex - 1, TextEncodingTypes.ISO88591)
 
 			Dim startOfFileNameIndex As Integer = endOfMimeTypeIndex + 1
 			Dim endOfFileNameIndex As Integer = FindTextTerminatorIndex(theFrameBytes, startOfFileNameIndex, encodingType)
@@ -160,7 +160,7 @@ Public Class ID3v23GeneralEncapsulatedObjectFrame
 
 		Dim mimeTypeBytes As [Byte]() = Encoding.GetEncoding("ISO-8859-1").GetBytes(MIMEType)
 		Dim filenameBytes As [Byte]() = StringToBytes(Me, FileName, TextEncodingType)
-		Dim objectDescriptionBytes As [Byte]() = Encoding.GetEncoding("ISO-8859-1").GetBytes(Description)
+		Dim objectDescriptionBytes As [Byte]() = StringToBytes(Me, Description, TextEncodingType)
 
 		With writer
 			' Fields are written in the order the byte constructor reads them.
@@ -169,7 +169,6 @@ Public Class ID3v23GeneralEncapsulatedObjectFrame
 			.Write(c_byteNull)
 			.Write(filenameBytes)
 			.Write(objectDescriptionBytes)
-			.Write(c_byteNull)
 			.Write(EncapsulatedObject)
 		End With
 		Return myStream.ToArray()

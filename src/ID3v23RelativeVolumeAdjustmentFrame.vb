@@ -40,8 +40,8 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
     Private m_BassPeakVolume As Short
 
     ''' <summary>
-    ''' Read from byte 1 of the frame and written back unchanged. The public constructor never
-    ''' assigns it, so it stays 0 there.
+    ''' Read from byte 1 of the frame and written back unchanged. The public constructor sets 16,
+    ''' the width GetFrameBytes writes.
     ''' </summary>
     Private m_BitsUsedForVolume As Byte
 
@@ -55,6 +55,7 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
     ''' </summary>
     Public Sub New()
         MyBase.New(c_FrameType, c_FrameID, c_FrameName, c_FrameDescription, c_TagVersion)
+        m_BitsUsedForVolume = 16
         m_RightAdjustmentType = RelativeVolumeAdjustmentType.Decrement
         m_RightVolumeChange = 0
         m_RightPeakVolume = 0

@@ -4,13 +4,64 @@ Imports Xunit
 Public Class ReadTests
 
     <Fact>
-    Public Sub ReadsTagsAndAudioInfo()
-        Using file As New Mp3File(Mp3Bytes.ID3v23Tag(Mp3Bytes.TextFrame23("TPE1", "Artist")), Mp3Bytes.Frames(3), Mp3Bytes.ID3v1Tag("V1 Title"))
+    Public Sub ReadsBothTagsPreferringID3v2AndTheAudioInfo()
+        Using file As New Mp3File(ID3v23Tag(TextFrame23("TPE1", "V2 Artist"), TextFrame23("TRCK", "3/12")), Frames(3), ID3v1Tag("V1 Title", "V1 Artist", "1999", 4, 17))
             Dim tags As New UltraID3()
             tags.Read(file.Path)
-            Assert.Equal("Artist", tags.Artist)
+            Assert.Equal("V2 Artist", tags.Artist)
             Assert.Equal("V1 Title", tags.Title)
+            Assert.Equal(CShort(1999), tags.Year)
+            Assert.Equal("Rock", tags.Genre)
+            Assert.Equal(CShort(3), tags.TrackNum)
+            Assert.Equal(CShort(12), tags.TrackCount)
             Assert.Equal(128, tags.FirstMPEGFrameInfo.Bitrate)
+            Assert.Equal(44100, tags.FirstMPEGFrameInfo.Frequency)
+            Assert.Equal(LayerTypes.MPEGLayer3, tags.FirstMPEGFrameInfo.Layer)
+            Assert.Equal(ModeTypes.JointStereo, tags.FirstMPEGFrameInfo.Mode)
+            Assert.Equal(78, CInt(tags.Duration.TotalMilliseconds))
+            Assert.Empty(tags.GetExceptions())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DecodesID3v22Frames()
+        Dim lyrics As Byte() = Join(New Byte() {0}, Latin1Bytes("engverse" & ChrW(0) & "la la"))
+        Dim comment As Byte() = Join(New Byte() {0}, Latin1Bytes("eng" & ChrW(0) & "v2.2 comment"))
+        Using file As New Mp3File(ID3v22Tag(TextFrame22("TT2", "Title 22"), TextFrame22("TP1", "Artist 22"), TextFrame22("TRK", "5/9"), Frame22("ULT", lyrics), Frame22("COM", comment), Frame22("WAS", Latin1Bytes("http://example.org/"))), Frames(2))
+            Dim tags As New UltraID3()
+            tags.Read(file.Path)
+            Assert.Equal(ID3v2TagVersions.ID3v22, tags.ID3v2Tag.Version)
+            Assert.Equal("Title 22", tags.Title)
+            Assert.Equal("Artist 22", tags.Artist)
+            Assert.Equal("v2.2 comment", tags.Comments)
+            Assert.Equal(CShort(5), tags.TrackNum)
+            Assert.Equal(CShort(9), tags.TrackCount)
+            Dim lyricsFrame = CType(tags.ID3v2Tag.Frames.GetFrames(ID3v2FrameTypes.ID3v22UnsyncedLyrics)(0), ID3v22UnsynchedLyricsFrame)
+            Assert.Equal("la la", lyricsFrame.UnsynchedLyrics)
+            Assert.Equal("verse", lyricsFrame.Description)
+            Assert.Equal("eng", lyricsFrame.Language)
+            Assert.Equal("http://example.org/", CType(tags.ID3v2Tag.Frames.GetFrames(ID3v2FrameTypes.ID3v22OfficialAudioSourceWebAddress)(0), ID3v2WebAddressFrame).WebAddress)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GetExceptionsOfALevelKeepsOnlyThatLevel()
+        Using file As New Mp3File(ID3v23Tag(TextFrame23("TYER", "abc"), Frame23("ETCO", New Byte() {1, 2, 3})), Frames(2))
+            Dim tags As New UltraID3()
+            tags.Read(file.Path)
+            Dim errors As ID3MetaDataException() = tags.GetExceptions(ID3ExceptionLevels.Error)
+            Dim warnings As ID3MetaDataException() = tags.GetExceptions(ID3ExceptionLevels.Warning)
+            Assert.IsType(Of ID3YearFormatException)(Assert.Single(errors))
+            Assert.IsType(Of ID3v2UnableToDecodeFrameYetException)(Assert.Single(warnings))
+            Assert.Equal(2, tags.GetExceptions().Length)
+            Assert.Contains("('abc')", errors(0).Message)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmptyFileThrowsZeroLengthFileException()
+        Using file As New Mp3File()
+            Assert.Throws(Of ID3ZeroLengthFileException)(Sub() Call New UltraID3().Read(file.Path))
         End Using
     End Sub
 

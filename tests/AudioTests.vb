@@ -1,0 +1,73 @@
+Imports HundredMilesSoftware.UltraID3Lib
+Imports Xunit
+
+Public Class AudioTests
+
+    Private Shared Function ReadTags(ByVal file As Mp3File) As UltraID3
+        Dim tags As New UltraID3()
+        tags.Read(file.Path)
+        Return tags
+    End Function
+
+    <Fact>
+    Public Sub TrackInfoWalksEveryFrameOfTheAudio()
+        Using file As New Mp3File(ID3v23Tag(TextFrame23("TIT2", "T")), Frames(10), ID3v1Tag("T"))
+            Dim trackInfo As MPEGTrackInfo = ReadTags(file).GetMPEGTrackInfo()
+            Assert.Equal(10L, trackInfo.FrameCount)
+            Assert.Equal(128S, trackInfo.AverageBitRate)
+            Assert.Equal(261.0, trackInfo.Duration.TotalMilliseconds)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ThePaddingBitLengthensTheFrame()
+        Using file As New Mp3File(Frames(3, padded:=True), Frames(2))
+            Dim tags As UltraID3 = ReadTags(file)
+            Assert.True(tags.FirstMPEGFrameInfo.PaddingFlag)
+            Assert.Equal(418, tags.FirstMPEGFrameInfo.GetFrameLength())
+            Assert.Equal(5L, tags.GetMPEGTrackInfo().FrameCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ADamagedFrameGivesItsPositionAndTheFramesBeforeIt()
+        Dim audio As Byte() = Frames(5)
+        audio(2 * 417) = 0
+        Using file As New Mp3File(ID3v23Tag(TextFrame23("TIT2", "T")), audio)
+            Dim tags As UltraID3 = ReadTags(file)
+            Dim failure = Assert.Throws(Of MPEGTrackInfoException)(Sub() tags.GetMPEGTrackInfo())
+            Assert.Equal(tags.FirstMPEGFrameInfo.FirstAudioFrameIndex + 2 * 417, failure.AudioFramePosition)
+            Assert.Equal(2L, failure.AudioFrameCount)
+            Assert.Equal(128S, failure.PartialAverageBitRate)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheVBRHeaderFrameCountGivesTheDurationElseTheFirstFrameEstimates()
+        Dim audio As Byte() = Frames(4)
+        Dim xing As Byte() = Join(Latin1Bytes("Xing"), New Byte() {0, 0, 0, 1, 0, 0, 0, 100})
+        xing.CopyTo(audio, 4 + 32)
+        Using vbr As New Mp3File(audio), cbr As New Mp3File(Frames(4))
+            Dim vbrTags As UltraID3 = ReadTags(vbr)
+            Assert.Equal(100L, vbrTags.FirstMPEGFrameInfo.VBRInfo.FrameCount)
+            Assert.Equal(100 * 1152 * 1000 \ 44100, CInt(Math.Floor(vbrTags.Duration.TotalMilliseconds)))
+            Dim cbrTags As UltraID3 = ReadTags(cbr)
+            Assert.False(cbrTags.FirstMPEGFrameInfo.VBRInfo.WasFound)
+            Assert.Equal(Math.Round(4 * 417 * 8 / 128), cbrTags.Duration.TotalMilliseconds)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HeaderFlagsAndEmphasisComeFromTheirBits()
+        Dim audio As Byte() = Frames(2)
+        audio(3) = &H4D
+        Using file As New Mp3File(audio)
+            Dim info As MPEGFrameInfo = ReadTags(file).FirstMPEGFrameInfo
+            Assert.Equal(EmphasisTypes.Emphasis5015ms, info.Emphasis)
+            Assert.True(info.CopyrightFlag)
+            Assert.True(info.OriginalFlag)
+            Assert.Equal(LevelTypes.MPEG1, info.Level)
+        End Using
+    End Sub
+
+End Class
