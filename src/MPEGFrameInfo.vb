@@ -515,8 +515,10 @@ Public Class MPEGFrameInfo
                     padding = 0
                 End If
                 ' Example: 128 kbps at 44100 Hz gives 144*128000/44100 = 417.96, floored to 417,
-                ' or 418 with padding.
-                Return CInt(Math.Floor((144 * ((Me.Bitrate * 1000) / Me.Frequency)) + padding))
+                ' or 418 with padding. MPEG 2 and 2.5 frames hold half the samples, so their
+                ' factor is 72.
+                Dim samplesPerFrameDiv8 As Integer = If(Me.Level = LevelTypes.MPEG1, 144, 72)
+                Return CInt(Math.Floor((samplesPerFrameDiv8 * ((Me.Bitrate * 1000) / Me.Frequency)) + padding))
         End Select
     End Function
 

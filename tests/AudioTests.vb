@@ -30,6 +30,19 @@ Public Class AudioTests
     End Sub
 
     <Fact>
+    Public Sub MPEG2FramesAreHalfAsLongAsMPEG1Frames()
+        ' MPEG-2 Layer III, 64 kbps, 22,050 Hz: 72 * 64000 / 22050 = 208 bytes
+        Dim frame(207) As Byte
+        frame(0) = &HFF : frame(1) = &HF3 : frame(2) = &H80 : frame(3) = &H44
+        Using file As New Mp3File(frame, frame, frame)
+            Dim tags As UltraID3 = ReadTags(file)
+            Assert.Equal(LevelTypes.MPEG2, tags.FirstMPEGFrameInfo.Level)
+            Assert.Equal(208, tags.FirstMPEGFrameInfo.GetFrameLength())
+            Assert.Equal(3L, tags.GetMPEGTrackInfo().FrameCount)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ADamagedFrameGivesItsPositionAndTheFramesBeforeIt()
         Dim audio As Byte() = Frames(5)
         audio(2 * 417) = 0
