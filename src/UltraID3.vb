@@ -553,7 +553,7 @@ Public Class UltraID3
             If ID3v2.TrackNum IsNot Nothing Then
                 Return ID3v2.TrackNum
             Else
-                Return Convert.ToInt16(ID3v1.TrackNum)
+                Return CType(ID3v1.TrackNum, Short?)
             End If
         End Get
         Set(ByVal value As Nullable(Of Short))

@@ -55,6 +55,7 @@ Public Class ReadTests
             Assert.IsType(Of ID3v2UnableToDecodeFrameYetException)(Assert.Single(warnings))
             Assert.Equal(2, tags.GetExceptions().Length)
             Assert.Contains("('abc')", errors(0).Message)
+            Assert.Null(tags.TrackNum)
         End Using
     End Sub
 
