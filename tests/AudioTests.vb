@@ -3,12 +3,6 @@ Imports Xunit
 
 Public Class AudioTests
 
-    Private Shared Function ReadTags(ByVal file As Mp3File) As UltraID3
-        Dim tags As New UltraID3()
-        tags.Read(file.Path)
-        Return tags
-    End Function
-
     <Fact>
     Public Sub TrackInfoWalksEveryFrameOfTheAudio()
         Using file As New Mp3File(ID3v23Tag(TextFrame23("TIT2", "T")), Frames(10), ID3v1Tag("T"))

@@ -4,12 +4,6 @@ Imports Xunit
 
 Public Class FrameTests
 
-    Private Shared Function ReadTags(ByVal file As Mp3File) As UltraID3
-        Dim tags As New UltraID3()
-        tags.Read(file.Path)
-        Return tags
-    End Function
-
     Private Shared Function FirstFrame(Of T As ID3v2Frame)(ByVal tags As UltraID3, ByVal frameType As ID3v2FrameTypes) As T
         Return CType(tags.ID3v2Tag.Frames.GetFrames(frameType)(0), T)
     End Function
@@ -25,7 +19,10 @@ Public Class FrameTests
             Dim userText As New ID3v23UserDefinedTextFrame("user text") With {.Description = "label"}
             frames.Add(userText)
             frames.Add(New ID3v23UserDefinedWebAddressFrame("http://example.org/", "home"))
+            frames.Add(New ID3v23OfficialArtistWebAddressFrame("http://artist.example.org/"))
             frames.Add(New ID3v23PartOfSetFrame(1, 2))
+            frames.Add(New ID3v23TrackNumFrame(3, 9))
+            frames.Add(New ID3v23PlayCounterFrame(12))
             frames.Add(New ID3v23BeatsPerMinuteFrame(120))
             frames.Add(New ID3v23PopularimeterFrame(196, 42, "me@example.org"))
             frames.Add(New ID3v23PrivateFrame("owner", New Byte() {9, 8, 7}))
@@ -52,7 +49,10 @@ Public Class FrameTests
             Dim userTextBack = FirstFrame(Of ID3v23UserDefinedTextFrame)(reread, ID3v2FrameTypes.ID3v23UserDefinedText)
             Assert.Equal({"label", "user text"}, {userTextBack.Description, userTextBack.UserDefinedText})
             Assert.Equal("http://example.org/", FirstFrame(Of ID3v2UserDefinedWebAddressFrame)(reread, ID3v2FrameTypes.ID3v23UserDefinedWebAddress).WebAddress)
+            Assert.Equal("http://artist.example.org/", FirstFrame(Of ID3v2WebAddressFrame)(reread, ID3v2FrameTypes.ID3v23OfficialArtistWebAddress).WebAddress)
             Assert.Equal(CByte(2), FirstFrame(Of ID3v2PartOfSetFrame)(reread, ID3v2FrameTypes.ID3v23PartOfSet).PartCount)
+            Assert.Equal({3S, 9S}, {reread.TrackNum.Value, reread.TrackCount.Value})
+            Assert.Equal(12, FirstFrame(Of ID3v23PlayCounterFrame)(reread, ID3v2FrameTypes.ID3v23PlayCounter).Counter)
             Assert.Equal(120L, FirstFrame(Of ID3v2BeatsPerMinuteFrame)(reread, ID3v2FrameTypes.ID3v23BeatsPerMinute).BeatsPerMinute)
             Dim popularity = FirstFrame(Of ID3v23PopularimeterFrame)(reread, ID3v2FrameTypes.ID3v23Popularimeter)
             Assert.Equal({"196", "42", "me@example.org"}, {popularity.Rating.ToString(), popularity.Counter.ToString(), popularity.EMailAddress})

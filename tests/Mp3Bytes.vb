@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Text
+Imports HundredMilesSoftware.UltraID3Lib
 
 ''' <summary>
 ''' Builds the bytes of small MP3 files: ID3v2.3 and ID3v2.2 tags, MPEG audio frames and an
@@ -8,6 +9,12 @@ Imports System.Text
 Friend Module Mp3Bytes
 
     Private ReadOnly Latin1 As Encoding = Encoding.GetEncoding("ISO-8859-1")
+
+    Function ReadTags(ByVal file As Mp3File) As UltraID3
+        Dim tags As New UltraID3()
+        tags.Read(file.Path)
+        Return tags
+    End Function
 
     Function Join(ParamArray parts As Byte()()) As Byte()
         Return parts.SelectMany(Function(part) part).ToArray()

@@ -4,12 +4,6 @@ Imports Xunit
 
 Public Class WriteTests
 
-    Private Shared Function ReadTags(ByVal file As Mp3File) As UltraID3
-        Dim tags As New UltraID3()
-        tags.Read(file.Path)
-        Return tags
-    End Function
-
     Private Shared Function EndsWith(ByVal bytes As Byte(), ByVal tail As Byte()) As Boolean
         Return bytes.Skip(bytes.Length - tail.Length).SequenceEqual(tail)
     End Function
