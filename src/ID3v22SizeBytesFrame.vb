@@ -1,5 +1,5 @@
 ''' <summary>
-''' ID3v2.2 "TSI" frame. The text is parsed here, as the v2.3 frame does.
+''' ID3v2.2 "TSI" frame. The base class decodes and parses the text.
 ''' </summary>
 Public Class ID3v22SizeBytesFrame
 	Inherits ID3v2SizeBytesFrame
@@ -10,19 +10,6 @@ Public Class ID3v22SizeBytesFrame
 
 	Friend Sub New(ByVal frameBytes() As Byte)
 		MyBase.New(mcFrameType, mcFrameID, mcTagVersion, frameBytes)
-		Dim parsedSize As Long
-		Try
-			parsedSize = Long.Parse(Text)
-		Catch ex As FormatException
-			Exceptions.Add(New ID3v2SizeBytesFormatException(Me, Text))
-		Catch ex As OverflowException
-			Exceptions.Add(New ID3v2SizeBytesFormatException(Me, Text))
-		End Try
-		Try
-			SizeBytes = parsedSize
-		Catch ex As ID3v2SizeBytesFormatException
-			Exceptions.Add(ex)
-		End Try
 	End Sub
 
 End Class
