@@ -54,7 +54,7 @@ Public Class ID3v1Tag
 
 	Private mstrFilename As String
 
-	Private mTextEncoding As Encoding = Encoding.ASCII
+	Private mTextEncoding As Encoding = getISO88591Encoding()
 
 #End Region
 
@@ -130,7 +130,7 @@ Public Class ID3v1Tag
 
 			' v1.1 of ID3 stores track num at end of comment
 			If (strComment.Substring(28, 1) <> ControlChars.NullChar) Then
-				mstrComments = strComment
+				mstrComments = StripNullAndTrailingChars(strComment)
 			Else
 				' Comments must be set before TrackNum, because the TrackNum setter rejects
 				' comments longer than 28 characters.
@@ -218,7 +218,7 @@ Public Class ID3v1Tag
 				Throw New ID3v1AlbumTooLongException(Me, Value)
 			End If
 
-			mstrAlbum = Value
+			mstrAlbum = Trim(Value)
 		End Set
 	End Property
 
@@ -232,7 +232,7 @@ Public Class ID3v1Tag
 				Throw New ID3v1ArtistTooLongException(Me, Value)
 			End If
 
-			mstrArtist = Value
+			mstrArtist = Trim(Value)
 		End Set
 	End Property
 
@@ -256,7 +256,7 @@ Public Class ID3v1Tag
 				Throw New ID3v1TitleTooLongException(Me, Value)
 			End If
 
-			mstrTitle = Value
+			mstrTitle = Trim(Value)
 		End Set
 	End Property
 

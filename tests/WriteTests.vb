@@ -62,6 +62,37 @@ Public Class WriteTests
     End Sub
 
     <Fact>
+    Public Sub ID3v1TrackNumbersAbove127ReadBack()
+        Using file As New Mp3File(Frames(2), ID3v1Tag("T"))
+            Dim tags As UltraID3 = ReadTags(file)
+            tags.TrackNum = 200
+            tags.Write()
+            Assert.Equal(CShort(200), ReadTags(file).TrackNum)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ID3v1CommentOf29CharactersReadsBackAsWritten()
+        Using file As New Mp3File(Frames(2), ID3v1Tag("T"))
+            Dim tags As UltraID3 = ReadTags(file)
+            tags.Comments = New String("c"c, 29)
+            tags.Write()
+            Assert.Equal(New String("c"c, 29), ReadTags(file).Comments)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ID3v1SettersStoreTheTrimmedText()
+        Using file As New Mp3File(Frames(2), ID3v1Tag("T"))
+            Dim tags As UltraID3 = ReadTags(file)
+            tags.Title = "  " & New String("t"c, 30)
+            tags.Write()
+            Assert.Equal(2 * 417 + 128, file.Bytes().Length)
+            Assert.Equal(New String("t"c, 30), ReadTags(file).Title)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OneUnexpectedErrorIsRethrownAsItself()
         Using file As New Mp3File(Frames(2), ID3v1Tag("T"))
             Dim tags As UltraID3 = ReadTags(file)
