@@ -225,11 +225,6 @@ Public Class ID3v2Tag
                 ' add frame to collection
                 m_frames.Add(frame)
 
-                ' if unsync, then ignore a trailing zero at the end of this frame, according to spec
-                If m_unsyncenabled AndAlso raw_frame_bytes.Length > 0 AndAlso raw_frame_bytes(raw_frame_bytes.Length - 1) = 255 Then
-                    br.ReadByte()
-                End If
-
             End If
 
             ' increment counter to keep track of how many tags we've read
@@ -423,11 +418,6 @@ Public Class ID3v2Tag
                 ' add frame to the collection
                 m_frames.Add(frame)
 
-                ' if unsync, then ignore a trailing zero at the end of this frame, according to spec
-                If m_unsyncenabled AndAlso raw_frame_bytes.Length > 0 AndAlso raw_frame_bytes(raw_frame_bytes.Length - 1) = 255 Then
-                    br.ReadByte()
-                End If
-
             End If
 
             ' increment counter to keep track of how many tags we've read
@@ -500,8 +490,8 @@ Public Class ID3v2Tag
                 ' remove the element to the right of the 255 found
                 al.RemoveAt(intVar + 1)
 
-                ' set the start index for the next loop
-                start = intVar + 2
+                ' set the start index for the next loop: the byte after the 255 may be another 255
+                start = intVar + 1
 
             End If
 
@@ -531,8 +521,8 @@ Public Class ID3v2Tag
             ' was it found?
             If idx > -1 Then ' yes
 
-                ' is the next byte and the one after empty?
-                If (CType(bytes(idx + 1), Byte) = 0) And (CType(bytes(idx + 2), Byte) = 0) Then ' '00' found after ff
+                ' is the next byte empty?
+                If (idx + 1 < bytes.Count) AndAlso (CType(bytes(idx + 1), Byte) = 0) Then ' '00' found after ff
                     Return idx
                 Else ' '00' not found after '255' found
                     Return getfirstffwithoutzeroafter(bytes, idx + 1)

@@ -56,6 +56,36 @@ Public Class ReadTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A zero byte after every 255 that is followed by a zero, by 224 or more, or by nothing.
+    ''' </summary>
+    Private Shared Function Unsynchronised(ByVal data As Byte()) As Byte()
+        Dim result As New List(Of Byte)
+        For i As Integer = 0 To data.Length - 1
+            result.Add(data(i))
+            If data(i) = 255 AndAlso (i = data.Length - 1 OrElse data(i + 1) = 0 OrElse data(i + 1) >= 224) Then result.Add(0)
+        Next
+        Return result.ToArray()
+    End Function
+
+    <Fact>
+    Public Sub UnsynchronisedTagsReadAndWriteBackTheOriginalText()
+        Dim v23 As Byte() = Tag(3, Unsynchronised(Join(TextFrame23("TIT2", "ÿÿàÿ"), TextFrame23("TPE1", "Artist ÿ"))), 0)
+        Dim v22 As Byte() = Tag(2, Unsynchronised(Join(TextFrame22("TT2", "ÿÿàÿ"), TextFrame22("TP1", "Artist ÿ"))), 0)
+        For Each tagBytes As Byte() In {v23, v22}
+            tagBytes(5) = 128
+            Using file As New Mp3File(tagBytes, Frames(2))
+                Dim tags As UltraID3 = ReadTags(file)
+                Assert.Equal({"ÿÿàÿ", "Artist ÿ"}, {tags.Title, tags.Artist})
+                Assert.IsType(Of ID3v2UnsynchronizationException)(Assert.Single(tags.GetExceptions()))
+                tags.Write()
+                Dim reread As UltraID3 = ReadTags(file)
+                Assert.Equal({"ÿÿàÿ", "Artist ÿ"}, {reread.Title, reread.Artist})
+                Assert.Empty(reread.GetExceptions())
+            End Using
+        Next
+    End Sub
+
     <Fact>
     Public Sub EmptyFileThrowsZeroLengthFileException()
         Using file As New Mp3File()
