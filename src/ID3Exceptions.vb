@@ -285,7 +285,11 @@ Public Class ID3v2OriginalYearFormatException
 	Inherits ID3FieldValueFormatException
 
 	Protected Friend Sub New(ByVal parent As ID3v2OriginalYearFrame, ByVal originalYear As System.Nullable(Of Int16))
-		MyBase.New(parent, "Original Year", originalYear.ToString, "Either a blank value or a four digit integer")
+		Me.New(parent, originalYear.ToString)
+	End Sub
+
+	Protected Friend Sub New(ByVal parent As ID3v2OriginalYearFrame, ByVal originalYearText As String)
+		MyBase.New(parent, "Original Year", originalYearText, "Either a blank value or a four digit integer")
 	End Sub
 
 End Class

@@ -51,8 +51,7 @@ Public MustInherit Class ID3v2Frame
     ''' <summary>
     ''' Maps the v2.3 and v2.2 variants of a frame to one version-independent category, so
     ''' callers can compare frames across tag versions. Types listed together at the end have no
-    ''' shared category and return NotApplicable. A type that matches no Case falls off the end
-    ''' and returns the default value of CommonID3v2FrameTypes.
+    ''' shared category and return NotApplicable.
     ''' </summary>
     Public Shared Function GetCommonID3v2FrameType(ByVal frameType As ID3v2FrameTypes) As CommonID3v2FrameTypes
 
@@ -325,20 +324,53 @@ Public MustInherit Class ID3v2Frame
 
                 Return CommonID3v2FrameTypes.UserDefinedText
 
+            Case ID3v2FrameTypes.ID3v23UniqueFileID, ID3v2FrameTypes.ID3v22UniqueFileID
+
+
+                Return CommonID3v2FrameTypes.UniqueFileID
+
+            Case ID3v2FrameTypes.ID3v23UnsyncedLyrics, ID3v2FrameTypes.ID3v22UnsyncedLyrics
+
+
+                Return CommonID3v2FrameTypes.UnsyncedLyrics
+
+            Case ID3v2FrameTypes.ID3v23CommercialInformationWebAddress, ID3v2FrameTypes.ID3v22CommercialInformationWebAddress
+
+
+                Return CommonID3v2FrameTypes.CommercialInformationWebAddress
+
+            Case ID3v2FrameTypes.ID3v23CopyrightInformationWebAddress, ID3v2FrameTypes.ID3v22CopyrightInformationWebAddress
+
+
+                Return CommonID3v2FrameTypes.CopyrightInformationWebAddress
+
+            Case ID3v2FrameTypes.ID3v23OfficialAudioFileWebAddress, ID3v2FrameTypes.ID3v22OfficialAudioFileWebAddress
+
+
+                Return CommonID3v2FrameTypes.OfficialAudioFileWebAddress
+
+            Case ID3v2FrameTypes.ID3v23OfficialArtistWebAddress, ID3v2FrameTypes.ID3v22OfficialArtistWebAddress
+
+
+                Return CommonID3v2FrameTypes.OfficialArtistWebAddress
+
+            Case ID3v2FrameTypes.ID3v23OfficialAudioSourceWebAddress, ID3v2FrameTypes.ID3v22OfficialAudioSourceWebAddress
+
+
+                Return CommonID3v2FrameTypes.OfficialAudioSourceWebAddress
+
+            Case ID3v2FrameTypes.ID3v23PublisherWebAddress, ID3v2FrameTypes.ID3v22PublisherWebAddress
+
+
+                Return CommonID3v2FrameTypes.PublisherWebAddress
+
             ' These frame kinds are marked as having no common category. A new frame type with
             ' no shared meaning belongs in this list rather than being left unmatched.
             Case ID3v2FrameTypes.ID3v22EncryptedMeta, _
                 ID3v2FrameTypes.ID3v23NonStandard, _
                 ID3v2FrameTypes.ID3v22NonStandard, _
                 ID3v2FrameTypes.ID3v23UserDefinedWebAddress, _
-                ID3v2FrameTypes.ID3v23UniqueFileID, _
-                ID3v2FrameTypes.ID3v23UnsyncedLyrics, _
-                ID3v2FrameTypes.ID3v23CommercialInformationWebAddress, _
-                ID3v2FrameTypes.ID3v23CopyrightInformationWebAddress, _
-                ID3v2FrameTypes.ID3v23OfficialAudioFileWebAddress, _
-                ID3v2FrameTypes.ID3v23OfficialArtistWebAddress, _
-                ID3v2FrameTypes.ID3v23OfficialAudioSourceWebAddress, _
-                ID3v2FrameTypes.ID3v23PublisherWebAddress, _
+                ID3v2FrameTypes.ID3v22UserDefinedWebAddress, _
                 ID3v2FrameTypes.ID3v23OfficialInternetRadioStationWebAddress, _
                 ID3v2FrameTypes.ID3v23TermsOfUse, _
                 ID3v2FrameTypes.ID3v23PaymentWebAddress, _

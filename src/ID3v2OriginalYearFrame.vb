@@ -22,6 +22,23 @@ Public MustInherit Class ID3v2OriginalYearFrame
                       ByVal tagVersion As ID3v2TagVersions, _
                       ByVal frameBytes As Byte())
         MyBase.New(frameType, frameID, FRAME_NAME, FRAME_DESC, tagVersion, frameBytes)
+
+        ' A text that is no valid year is recorded in Exceptions rather than thrown, and
+        ' OriginalYear stays Nothing.
+        Dim parsedYear As Nullable(Of Short) = Nothing
+        Try
+            parsedYear = ToNullableShort(Me.Text)
+        Catch ex As FormatException
+            Exceptions.Add(New ID3v2OriginalYearFormatException(Me, Me.Text))
+        Catch ex As OverflowException
+            Exceptions.Add(New ID3v2OriginalYearFormatException(Me, Me.Text))
+        End Try
+
+        Try
+            Me.OriginalYear = parsedYear
+        Catch ex As ID3v2OriginalYearFormatException
+            Exceptions.Add(ex)
+        End Try
     End Sub
 
     Protected Sub New(ByVal frameType As ID3v2FrameTypes, _

@@ -190,6 +190,36 @@ Public Class FrameTests
     End Sub
 
     <Fact>
+    Public Sub CommonTypeLookupsFindLyricsFileIDsAndWebAddressesOfBothVersions()
+        Dim lyrics As Byte() = Join(New Byte() {0}, Latin1Bytes("eng" & ChrW(0) & "words"))
+        Dim fileID As Byte() = Join(Latin1Bytes("id" & ChrW(0)), New Byte() {7})
+        Dim userAddress As Byte() = Join(New Byte() {0}, Latin1Bytes("home" & ChrW(0) & "http://example.org/"))
+        Using v23 As New Mp3File(ID3v23Tag(Frame23("USLT", lyrics), Frame23("UFID", fileID), Frame23("WOAS", Latin1Bytes("http://source/"))), Frames(2)),
+              v22 As New Mp3File(ID3v22Tag(TextFrame22("TP1", "Artist"), Frame22("ULT", lyrics), Frame22("UFI", fileID), Frame22("WAS", Latin1Bytes("http://source/")), Frame22("WXX", userAddress)), Frames(2))
+            For Each file As Mp3File In {v23, v22}
+                Dim frames As ID3FrameCollection = ReadTags(file).ID3v2Tag.Frames
+                Assert.Equal(1, frames.GetFrames(CommonMultipleInstanceID3v2FrameTypes.UnsyncedLyrics).Count)
+                Assert.Equal(1, frames.GetFrames(CommonMultipleInstanceID3v2FrameTypes.UniqueFileID).Count)
+                Assert.Equal("http://source/", CType(frames.GetFrame(CommonSingleInstanceID3v2FrameTypes.OfficialAudioSourceWebAddress), ID3v2WebAddressFrame).WebAddress)
+            Next
+            Dim v22Frames As ID3FrameCollection = ReadTags(v22).ID3v2Tag.Frames
+            v22Frames.Remove(CommonID3v2FrameTypes.Artist)
+            Assert.Equal(4, v22Frames.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OriginalYearIsParsedFromTheFrameTextAndABadOneIsRecorded()
+        Using v23 As New Mp3File(ID3v23Tag(TextFrame23("TORY", "1977")), Frames(2)), v22 As New Mp3File(ID3v22Tag(TextFrame22("TOR", "1970")), Frames(2)), bad As New Mp3File(ID3v23Tag(TextFrame23("TORY", "19x7")), Frames(2))
+            Assert.Equal(1977S, FirstFrame(Of ID3v2OriginalYearFrame)(ReadTags(v23), ID3v2FrameTypes.ID3v23OriginalYear).OriginalYear)
+            Assert.Equal(1970S, FirstFrame(Of ID3v2OriginalYearFrame)(ReadTags(v22), ID3v2FrameTypes.ID3v22OriginalYear).OriginalYear)
+            Dim badTags As UltraID3 = ReadTags(bad)
+            Assert.Contains("('19x7')", Assert.IsType(Of ID3v2OriginalYearFormatException)(Assert.Single(badTags.GetExceptions())).Message)
+            Assert.Null(FirstFrame(Of ID3v2OriginalYearFrame)(badTags, ID3v2FrameTypes.ID3v23OriginalYear).OriginalYear)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GenreInfosListTheID3v1GenresByNumber()
         Dim genres As GenreInfoCollection = New UltraID3().GenreInfos
         Assert.Equal({"Blues", "Rock", "Synthpop"}, {genres(0), genres(17), genres(147)})
