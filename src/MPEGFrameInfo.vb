@@ -393,11 +393,18 @@ Public Class MPEGFrameInfo
                     Case 2 : Return 32000
                     Case 3 : Return 0
                 End Select
-            Case LevelTypes.MPEG2, LevelTypes.MPEG2_5
+            Case LevelTypes.MPEG2
                 Select Case samplerateSubset
                     Case 0 : Return 22050
                     Case 1 : Return 24000
                     Case 2 : Return 16000
+                    Case 3 : Return 0
+                End Select
+            Case LevelTypes.MPEG2_5
+                Select Case samplerateSubset
+                    Case 0 : Return 11025
+                    Case 1 : Return 12000
+                    Case 2 : Return 8000
                     Case 3 : Return 0
                 End Select
         End Select
@@ -499,15 +506,16 @@ Public Class MPEGFrameInfo
     ''' </summary>
     Public Function GetFrameLength() As Integer
         Select Case Me.Layer
-            Case LayerTypes.MPEGLayer1, LayerTypes.MPEGLayer2
+            Case LayerTypes.MPEGLayer1
                 Dim padding As Integer
                 If Me.PaddingFlag Then
-                    padding = 4
+                    padding = 1
                 Else
                     padding = 0
                 End If
-                Return CInt(((((12 * (Me.Bitrate * 1000)) / Me.Frequency) + padding) * 4))
-            Case LayerTypes.MPEGLayer3
+                ' Layer I frames are counted in 4-byte slots, and padding adds one slot.
+                Return CInt((Math.Floor((12 * (Me.Bitrate * 1000)) / Me.Frequency) + padding) * 4)
+            Case LayerTypes.MPEGLayer2, LayerTypes.MPEGLayer3
                 Dim padding As Integer
                 If Me.PaddingFlag Then
                     padding = 1
@@ -515,9 +523,9 @@ Public Class MPEGFrameInfo
                     padding = 0
                 End If
                 ' Example: 128 kbps at 44100 Hz gives 144*128000/44100 = 417.96, floored to 417,
-                ' or 418 with padding. MPEG 2 and 2.5 frames hold half the samples, so their
-                ' factor is 72.
-                Dim samplesPerFrameDiv8 As Integer = If(Me.Level = LevelTypes.MPEG1, 144, 72)
+                ' or 418 with padding. MPEG 2 and 2.5 Layer III frames hold half the samples, so
+                ' their factor is 72; Layer II keeps 144 at every level.
+                Dim samplesPerFrameDiv8 As Integer = If(Me.Level = LevelTypes.MPEG1 OrElse Me.Layer = LayerTypes.MPEGLayer2, 144, 72)
                 Return CInt(Math.Floor((samplesPerFrameDiv8 * ((Me.Bitrate * 1000) / Me.Frequency)) + padding))
         End Select
     End Function

@@ -36,6 +36,48 @@ Public Class AudioTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' An audio frame of the given length whose header bytes 2 and 3 are given; joint stereo.
+    ''' </summary>
+    Private Shared Function AudioFrame(ByVal header2 As Byte, ByVal header3 As Byte, ByVal length As Integer) As Byte()
+        Dim frame(length - 1) As Byte
+        frame(0) = &HFF : frame(1) = header2 : frame(2) = header3 : frame(3) = &H44
+        Return frame
+    End Function
+
+    <Fact>
+    Public Sub MPEG25FramesUseTheirOwnSampleRates()
+        ' MPEG-2.5 Layer III, 32 kbps, 8,000 Hz: 72 * 32000 / 8000 = 288 bytes
+        Dim frame As Byte() = AudioFrame(&HE3, &H48, 288)
+        Using file As New Mp3File(frame, frame, frame)
+            Dim tags As UltraID3 = ReadTags(file)
+            Assert.Equal(8000, tags.FirstMPEGFrameInfo.Frequency)
+            Assert.Equal(288, tags.FirstMPEGFrameInfo.GetFrameLength())
+            Assert.Equal(216.0, tags.Duration.TotalMilliseconds)
+            Assert.Equal(3L, tags.GetMPEGTrackInfo().FrameCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LayerIIFrameLengthUsesTheFactor144()
+        ' MPEG-1 Layer II, 128 kbps, 44,100 Hz: 417 bytes, 418 padded
+        Using file As New Mp3File(AudioFrame(&HFD, &H82, 418), AudioFrame(&HFD, &H80, 417), AudioFrame(&HFD, &H80, 417))
+            Dim tags As UltraID3 = ReadTags(file)
+            Assert.Equal(418, tags.FirstMPEGFrameInfo.GetFrameLength())
+            Assert.Equal(3L, tags.GetMPEGTrackInfo().FrameCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LayerIPaddingIsOneFourByteSlot()
+        ' MPEG-1 Layer I, 256 kbps, 44,100 Hz: 12 * 256000 / 44100 = 69 slots, 276 bytes, 280 padded
+        Using file As New Mp3File(AudioFrame(&HFF, &H82, 280), AudioFrame(&HFF, &H80, 276), AudioFrame(&HFF, &H82, 280))
+            Dim tags As UltraID3 = ReadTags(file)
+            Assert.Equal(280, tags.FirstMPEGFrameInfo.GetFrameLength())
+            Assert.Equal(3L, tags.GetMPEGTrackInfo().FrameCount)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ADamagedFrameGivesItsPositionAndTheFramesBeforeIt()
         Dim audio As Byte() = Frames(5)
