@@ -151,6 +151,9 @@ Public Class ID3v1Tag
 				mExceptions.Add(New ID3InvalidGenreException(Me, byteCurrGenre))
 			End If
 
+			' A file with no room for the size and marker before the tag holds no LYRICS3v2 tag
+			If (lngLength < mcbytID3v1TagSize + mcbytID3Lyrics3v2TagIDSize + 6) Then Return
+
 			' Seek back 9 bytes plus LYRICS3v2 tag ID size to see if there is an LYRICS3v2 tag
 			binReader.BaseStream.Position = (lngLength - mcbytID3v1TagSize - mcbytID3Lyrics3v2TagIDSize)
 
@@ -168,8 +171,8 @@ Public Class ID3v1Tag
 				' Get six chars = Lyrics3v2 TagSize
 				Dim strLyrics3v2Size As New String(binReader.ReadChars(6))
 
-				' Store the LYRICS3v2 tag size
-				mintLyrics3v2TagSize = CInt(strLyrics3v2Size)
+				' Store the LYRICS3v2 tag size; a size that is not a number leaves the block uncounted
+				mblnHasLyrics3v2Tag = Integer.TryParse(strLyrics3v2Size, mintLyrics3v2TagSize)
 
 			End If
 		Else

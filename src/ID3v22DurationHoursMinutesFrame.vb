@@ -24,6 +24,7 @@ Public Class ID3v22DurationHoursMinutesFrame
   Public Sub New(ByVal textEncodingType As TextEncodingTypes)
 
     MyBase.New(FRAME_TYPE, FRAME_ID, TAG_VERSION)
+    Me.TextEncodingType = textEncodingType
 
   End Sub
 

@@ -189,8 +189,9 @@ Public Class ID3v23PopularimeterFrame
 
     ''' <summary>
     ''' Example: "a@b" 00 FF 00 00 00 05 puts the null at 3, the rating 255 at 4, and the
-    ''' counter bytes from 5. If no null is found, IndexOf returns -1 and GetChars throws. Every
-    ''' failure becomes a single ID3v2InvalidFrameDataException.
+    ''' counter bytes from 5. The counter is optional: "a@b" 00 FF has none. If no null is found,
+    ''' IndexOf returns -1 and GetChars throws. Every failure becomes a single
+    ''' ID3v2InvalidFrameDataException.
     ''' </summary>
     Friend Sub New(ByVal FrameData As Byte())
 
@@ -203,7 +204,8 @@ Public Class ID3v23PopularimeterFrame
             Dim ratingValue As Byte = CByte(FrameData(indexOfFirstNull + 1))
             Dim frameInfo As String = New String(getISO88591Encoding().GetChars(FrameData))
             Dim counterBytes As Byte() = SubArray(FrameData, indexOfFirstNull + 2)
-            Dim counterValue As Integer = ConvertFromBigEndian32(counterBytes)
+            Dim counterValue As Integer? = Nothing
+            If counterBytes.Length > 0 Then counterValue = ConvertFromBigEndian32(counterBytes)
 
             ' The fields are assigned only after every read has succeeded, so a failed parse
             ' leaves e-mail, rating and counter all unset.
@@ -211,7 +213,7 @@ Public Class ID3v23PopularimeterFrame
 
                 .EMailAddress = eMail
                 .Rating = CType(ratingValue, Byte?)
-                .Counter = CType(counterValue, Integer?)
+                .Counter = counterValue
 
             End With
 
@@ -270,21 +272,21 @@ Public Class ID3v23PopularimeterFrame
     End Function
 
     ''' <summary>
-    ''' Set only when rating, a non-empty e-mail and the counter are all present. In Visual
+    ''' Set when rating and a non-empty e-mail are present; the counter is optional. In Visual
     ''' Basic a Nothing string compares equal to String.Empty, so a missing e-mail counts as
-    ''' empty. And evaluates all three operands.
+    ''' empty. And evaluates both operands.
     ''' </summary>
     Public Overrides ReadOnly Property IsSet() As Boolean
 
         Get
-            Return mbytRating.HasValue And (mstrEMail <> String.Empty) And MyBase.IsSet
+            Return mbytRating.HasValue And (mstrEMail <> String.Empty)
         End Get
 
     End Property
 
     ''' <summary>
-    ''' Written in the order the parsing constructor reads. Rating and counter must both have
-    ''' values, because .Value throws otherwise.
+    ''' Written in the order the parsing constructor reads. Rating must have a value, because
+    ''' .Value throws otherwise; a counter with no value is left out.
     ''' </summary>
     Friend Overrides Function GetFrameBytes() As Byte()
 
@@ -294,7 +296,7 @@ Public Class ID3v23PopularimeterFrame
             Dim emailBytes As Byte() = getISO88591Encoding().GetBytes(mstrEMail)
             ' The base class serializes only the counter, so its bytes form the tail of this
             ' frame.
-            Dim counterBytes As Byte() = MyBase.GetFrameBytes
+            Dim counterBytes As Byte() = If(Me.Counter.HasValue, MyBase.GetFrameBytes, New Byte() {})
             .Write(emailBytes)
             .Write(c_byteNull)
             .Write(mbytRating.Value)

@@ -25,6 +25,8 @@ Public Class ID3v23CompactDiscIdentifierFrame
   Public Sub New()
     MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
     _trackFrameAddresses = New ArrayList()
+    ' No bytes yet, so MCDIFrameFormat, ToString and GetFrameBytes have an array to read.
+    _allFrameBytes = New Byte() {}
   End Sub
   Friend Sub New(ByVal frameBytes As Byte())
     MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)

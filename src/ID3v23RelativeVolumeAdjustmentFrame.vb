@@ -40,8 +40,8 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
     Private m_BassPeakVolume As Short
 
     ''' <summary>
-    ''' Read from byte 1 of the frame and written back unchanged. The public constructor sets 16,
-    ''' the width GetFrameBytes writes.
+    ''' Read from byte 1 of the frame. Only 16 is decoded, and GetFrameBytes always writes 16,
+    ''' the width of the values it writes.
     ''' </summary>
     Private m_BitsUsedForVolume As Byte
 
@@ -55,7 +55,6 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
     ''' </summary>
     Public Sub New()
         MyBase.New(c_FrameType, c_FrameID, c_FrameName, c_FrameDescription, c_TagVersion)
-        m_BitsUsedForVolume = 16
         m_RightAdjustmentType = RelativeVolumeAdjustmentType.Decrement
         m_RightVolumeChange = 0
         m_RightPeakVolume = 0
@@ -232,7 +231,7 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
             ' change values and then both peaks, first for the front pair and again for the
             ' back pair.
             .Write(flags)
-            .Write(Me.m_BitsUsedForVolume)
+            .Write(CByte(16))
             ' Each Short is written as two big-endian bytes, as the byte constructor reads it. All
             ' twelve values are always written, giving 2 + 24 = 26 bytes even when fewer channels
             ' were read.

@@ -25,7 +25,7 @@ Public MustInherit Class ID3v2DurationHoursMinutesFrame
   End Sub
 
   ''' <summary>
-  ''' Reads the "H:M" text that SetText writes. Other text is recorded as invalid frame data and
+  ''' Reads the "HH:MM" text that SetText writes. Other text is recorded as invalid frame data and
   ''' leaves the duration zero.
   ''' </summary>
   Protected Sub New(ByVal frameType As ID3v2FrameTypes, _
@@ -95,14 +95,14 @@ Public MustInherit Class ID3v2DurationHoursMinutesFrame
 #Region "Private Methods"
 
   ''' <summary>
-  ''' Writes only the Hours and Minutes components, unpadded, with no seconds or days. For
-  ''' example, 1:05:30 becomes "1:5" and 1.02:00:00 becomes "2:0".
+  ''' Writes the whole hours, days included, and the minutes, each at least two digits, with no
+  ''' seconds. For example, 1:05:30 becomes "01:05" and 1.02:00:00 becomes "26:00".
   ''' </summary>
   Private Sub SetText()
 
     ' A zero duration is written as empty text.
     If m_duration.Equals(TimeSpan.Zero) = False Then
-      Text = m_duration.Hours & ":" & m_duration.Minutes
+      Text = String.Format("{0:00}:{1:00}", Math.Floor(m_duration.TotalHours), m_duration.Minutes)
     Else
       Text = String.Empty
     End If

@@ -718,6 +718,7 @@ Public Class ID3v23DurationHoursMinutesFrame
 
     Public Sub New(ByVal textEncodingType As TextEncodingTypes)
         MyBase.New(m_FrameType, m_FrameID, m_TagVersion)
+        Me.TextEncodingType = textEncodingType
     End Sub
 
     Public Sub New(ByVal duration As TimeSpan)

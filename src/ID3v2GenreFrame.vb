@@ -137,9 +137,9 @@ Public MustInherit Class ID3v2GenreFrame
             genreToken = genreToken.Trim(m_delimeterCharacterArray)
 
             Try
-              ' Values above 255 do not fit a Byte and raise OverflowException, which is logged
-              ' with the raw token. A number in range but absent from the genre table is logged
-              ' with the number.
+              ' Values above 255 do not fit a Byte and raise OverflowException, and a token such
+              ' as "17.5" raises FormatException; both are logged with the raw token. A number in
+              ' range but absent from the genre table is logged with the number.
               Dim genreNumber As Byte = Byte.Parse(genreToken)
 
               If GenreInfoCollection.IsValidGenre(genreNumber) Then
@@ -148,20 +148,25 @@ Public MustInherit Class ID3v2GenreFrame
                 Exceptions.Add(New ID3InvalidGenreException(Me, genreNumber))
               End If
 
-            Catch ex As OverflowException
+            Catch ex As Exception When TypeOf ex Is OverflowException OrElse TypeOf ex Is FormatException
               Exceptions.Add(New ID3InvalidGenreException(Me, genreToken))
             End Try
 
           Else
 
             'Since the genre number is not numeric, then it is straight text. So the genre will be set to this text.
-            'A token starting with a parenthesis is split, and only its non-numeric parts are kept.
+            'A token starting with a parenthesis is split. Its non-numeric parts are kept, and
+            'its numbers are looked up only when it holds nothing else.
             If genreToken.StartsWith("(") = False Then
               AppendGenreString(genreToken)
             Else
-              ' The numeric part is dropped, not looked up. "(17)Rock" splits into "17" and
-              ' "Rock", and only "Rock" is appended.
+              ' The numeric part of "(17)Rock" is dropped, not looked up: it splits into "17"
+              ' and "Rock", and only "Rock" is appended. "(17)(31)" has only numbers, so both
+              ' are processed as genre numbers.
               Dim splitGenreToken() As String = genreToken.Split(m_delimeterCharacterArray, StringSplitOptions.RemoveEmptyEntries)
+              If Array.TrueForAll(splitGenreToken, Function(part) IsNumeric(part)) Then
+                ProcessGenreArray(splitGenreToken)
+              End If
               For Each tempGenreToken As String In splitGenreToken
                 If IsNumeric(tempGenreToken) = False Then
                   AppendGenreString(tempGenreToken)

@@ -51,10 +51,12 @@ Public MustInherit Class ID3v2OriginalYearFrame
                       ByVal frameID As String, _
                       ByVal tagVersion As ID3v2TagVersions, _
                       ByVal originalYear As String)
-        ' Only the frame text is set here. OriginalYear keeps its default of Nothing until the
-        ' property itself is assigned.
+        ' The frame text is kept as given. OriginalYear is taken from it when it holds a valid
+        ' year, and otherwise keeps its default of Nothing until the property itself is assigned.
         MyBase.New(frameType, frameID, FRAME_NAME, FRAME_DESC, tagVersion, TextEncodingTypes.ISO88591)
         Me.Text = originalYear
+        Dim parsedYear As Short
+        If Short.TryParse(originalYear, parsedYear) AndAlso CType(parsedYear, Short?).IsValidYear Then Me.m_originalYear = parsedYear
     End Sub
 #End Region
 

@@ -136,9 +136,9 @@ Public MustInherit Class ID3v2UserDefinedWebAddressFrame
 
   Public Overrides ReadOnly Property IsSet() As Boolean
     Get
-      ' Both the address and the description must be non-empty. In VB, a Nothing string compares
-      ' equal to String.Empty, so Nothing counts as unset.
-      If WebAddress <> String.Empty AndAlso Description <> String.Empty Then
+      ' The address must be non-empty; the description may be empty. In VB, a Nothing string
+      ' compares equal to String.Empty, so Nothing counts as unset.
+      If WebAddress <> String.Empty Then
         Return True
       End If
       Return False

@@ -58,7 +58,9 @@ Public Class InvolvedPersonCollection
 	''' </summary>
 	Public Sub Remove(ByVal value As String)
 
-		Me.List.Remove(value)
+		' The list holds InvolvedPerson objects, so the first person with this name is removed.
+		' A name that is not in the list throws, as removing a missing item does.
+		Me.List.Remove(Me.InnerList.Cast(Of InvolvedPerson)().FirstOrDefault(Function(person) person.PersonName = value))
 
 	End Sub
 
@@ -84,7 +86,9 @@ Public Class InvolvedPersonCollection
 
 	Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
 
-		Me.OnListChanged(New ListChangedEventArgs(ListChangedType.ItemAdded, index))
+		' The sort may move the new person, so its index is taken after sorting.
+		Me.InnerList.Sort()
+		Me.OnListChanged(New ListChangedEventArgs(ListChangedType.ItemAdded, Me.InnerList.IndexOf(value)))
 
 	End Sub
 
@@ -99,7 +103,7 @@ Public Class InvolvedPersonCollection
 		' This is a reference check, so assigning the same instance to a slot raises nothing.
 		If oldValue IsNot newValue Then
 
-			Me.OnListChanged(New ListChangedEventArgs(ListChangedType.ItemAdded, index))
+			Me.OnListChanged(New ListChangedEventArgs(ListChangedType.ItemChanged, index))
 		End If
 	End Sub
 
@@ -107,9 +111,9 @@ Public Class InvolvedPersonCollection
 
 	Public Event ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs) Implements System.ComponentModel.IBindingList.ListChanged
 
-	Friend Sub OnInnerPropertyChanged(ByVal propertyName As String)
+	Friend Sub OnInnerPropertyChanged(ByVal person As InvolvedPerson)
 
-		Dim index As Integer = Me.List.IndexOf(propertyName)
+		Dim index As Integer = Me.List.IndexOf(person)
 
 		Me.OnListChanged(New ListChangedEventArgs(ListChangedType.ItemChanged, index))
 
@@ -123,7 +127,8 @@ Public Class InvolvedPersonCollection
 
 	Public ReadOnly Property AllowNew() As Boolean Implements System.ComponentModel.IBindingList.AllowNew
 		Get
-			Return True
+			' AddNew is not supported.
+			Return False
 		End Get
 	End Property
 

@@ -103,7 +103,7 @@ Public Class LanguageInfoCollection
             .Add(New LanguageInfo("chr", "Cherokee"))
             .Add(New LanguageInfo("chy", "Cheyenne"))
             .Add(New LanguageInfo("chb", "Chibcha"))
-            .Add(New LanguageInfo("chi", "Chinese (chb)"))
+            .Add(New LanguageInfo("chi", "Chinese (chi)"))
             .Add(New LanguageInfo("zho", "Chinese (zho)"))
             .Add(New LanguageInfo("chn", "Chinook jargon"))
             .Add(New LanguageInfo("cho", "Choctaw"))
@@ -204,12 +204,7 @@ Public Class LanguageInfoCollection
             .Add(New LanguageInfo("ine", "Indo-European (Other)"))
             .Add(New LanguageInfo("ind", "Indonesian"))
             .Add(New LanguageInfo("ina", "Interlingua (International Auxiliary language Association)"))
-            ' This entry reuses "ine", the code already given to "Indo-European (Other)"
-            ' above. Codes are therefore not unique keys in this list. A search that stops at
-            ' the first match for "ine" returns the Indo-European entry, and that entry's name
-            ' is what appears for a tag holding "ine". Check code uniqueness before building
-            ' any dictionary keyed on code, because adding a duplicate key throws.
-            .Add(New LanguageInfo("ine", "Interlingue"))
+            .Add(New LanguageInfo("ile", "Interlingue"))
             .Add(New LanguageInfo("iku", "Inuktitut"))
             .Add(New LanguageInfo("ipk", "Inupiak"))
             .Add(New LanguageInfo("ira", "Iranian (Other)"))
@@ -270,13 +265,10 @@ Public Class LanguageInfoCollection
             .Add(New LanguageInfo("lun", "Lunda"))
             .Add(New LanguageInfo("luo", "Luo (Kenya and Tanzania)"))
             .Add(New LanguageInfo("mac", "Macedonian (mac)"))
-            .Add(New LanguageInfo("mak", "Macedonian (mak)"))
+            .Add(New LanguageInfo("mkd", "Macedonian (mkd)"))
             .Add(New LanguageInfo("mad", "Madurese"))
             .Add(New LanguageInfo("mag", "Magahi"))
             .Add(New LanguageInfo("mai", "Maithili"))
-            ' "mak" appears a second time here, after "Macedonian (mak)" a few lines up. The
-            ' same first-match rule applies: a code search finds the Macedonian entry, and
-            ' "Makasar" can only be reached by its index.
             .Add(New LanguageInfo("mak", "Makasar"))
             .Add(New LanguageInfo("mlg", "Malagasy"))
             .Add(New LanguageInfo("may", "Malay (may)"))

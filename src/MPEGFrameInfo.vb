@@ -24,8 +24,8 @@ Public Class MPEGFrameInfo
 #Region " Constructors "
     ''' <summary>
     ''' Scans the stream for a frame sync. A match needs byte FF, then a byte of at least E0 (top
-    ''' three bits set), then a third byte below F0 (bitrate index not 15) with its lowest bit
-    ''' clear.
+    ''' three bits set), then a third byte below F0 (bitrate index not 15). After a failed
+    ''' match the scan goes on from the byte after the FF, which may begin the real sync.
     ''' </summary>
     Friend Sub New(ByVal br As IO.BinaryReader, ByVal lastAudioFrameOffset As Integer)
         MyBase.New()
@@ -34,13 +34,15 @@ Public Class MPEGFrameInfo
             Dim header2 As Byte
             Do
                 If br.ReadByte = &HFF Then
+                    Dim afterSyncByte As Long = br.BaseStream.Position
                     header2 = br.ReadByte
                     If header2 >= &HE0 Then
                         Dim header3 As Byte = br.ReadByte
-                        If header3 < &HF0 And (header3 And &H1) <> 1 Then
+                        If header3 < &HF0 Then
                             Exit Do
                         End If
                     End If
+                    br.BaseStream.Position = afterSyncByte
                 End If
             Loop
 

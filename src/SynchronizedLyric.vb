@@ -144,13 +144,17 @@ Public Class SynchronizedLyricCollection
         End Get
     End Property
 
+    ''' <summary>
+    ''' Removes the first lyric with this text. Text that is not in the list throws, as removing
+    ''' a missing item does.
+    ''' </summary>
     Public Overloads Sub Remove(ByVal value As String)
-        MyBase.List.Remove(value)
+        MyBase.List.Remove(MyBase.InnerList.Cast(Of SynchronizedLyric)().FirstOrDefault(Function(item) item.Lyric = value))
     End Sub
 
     Protected Overridable Sub OnListChanged(ByVal ev As System.ComponentModel.ListChangedEventArgs)
-        ' The sort runs before the event so handlers see the list in order. The index in the event
-        ' args was taken before the sort.
+        ' The sort runs before the event so handlers see the list in order. Only an insert takes
+        ' its index after sorting; the other indexes were taken before.
         MyBase.InnerList.Sort()
         RaiseEvent ListChanged(Me, ev)
     End Sub
@@ -160,7 +164,9 @@ Public Class SynchronizedLyricCollection
     End Sub
 
     Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
-        OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemAdded, index))
+        ' The sort may move the new lyric, so its index is taken after sorting.
+        MyBase.InnerList.Sort()
+        OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemAdded, MyBase.InnerList.IndexOf(value)))
     End Sub
 
     Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
@@ -169,14 +175,14 @@ Public Class SynchronizedLyricCollection
 
     Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
         ' Setting an item to the same object raises nothing. Replacing it with a different object
-        ' is reported as ItemAdded.
+        ' is reported as ItemChanged.
         If oldValue IsNot newValue Then
-            OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemAdded, index))
+            OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, index))
         End If
     End Sub
 
     Friend Sub UpdateListChanged(ByVal lyric As String)
-        Dim i As Integer = List.IndexOf(lyric)
+        Dim i As Integer = List.IndexOf(MyBase.InnerList.Cast(Of SynchronizedLyric)().FirstOrDefault(Function(item) item.Lyric = lyric))
         OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, i))
     End Sub
 #End Region
@@ -188,9 +194,12 @@ Public Class SynchronizedLyricCollection
         End Get
     End Property
 
+    ''' <summary>
+    ''' AddNew is not supported.
+    ''' </summary>
     ReadOnly Property AllowNew() As Boolean Implements System.ComponentModel.IBindingList.AllowNew
         Get
-            Return True
+            Return False
         End Get
     End Property
 

@@ -334,6 +334,9 @@ Public Enum ID3v22FrameTypes
     ' Unique file identifier
     UniqueFileID = 112
 
+    ' Unsynchronized lyric/text transcription
+    UnsyncedLyrics = 114
+
     ' Commercial information 
     CommercialInformationWebAddress = 116
 

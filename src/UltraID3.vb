@@ -564,10 +564,11 @@ Public Class UltraID3
 
                 Try
                     ' The v1 track number is stored as a Byte, so only values up to 255 are
-                    ' written there. Larger values are recorded as a format error while v2
-                    ' still receives the value. A negative value makes Convert.ToByte throw
-                    ' OverflowException, which is wrapped as an unexpected exception.
-                    If (value IsNot Nothing) AndAlso (value <= 255) Then
+                    ' written there; Nothing becomes 0, which clears it. Larger values are
+                    ' recorded as a format error while v2 still receives the value. A negative
+                    ' value makes Convert.ToByte throw OverflowException, which is wrapped as an
+                    ' unexpected exception.
+                    If (value Is Nothing) OrElse (value <= 255) Then
                         ID3v1.TrackNum = Convert.ToByte(value)
                     Else
                         ex.Add(New ID3v1TrackNumFormatException(ID3v1, value.Value))

@@ -37,6 +37,7 @@ Public Class FrameTests
             frames.Add(New ID3v23GeneralEncapsulatedObjectFrame("application/x-test", "a.bin", "object", New Byte() {5, 6}))
             frames.Add(New ID3v23RelativeVolumeAdjustmentFrame() With {.RightChannelRelativeVolumeChange = 300, .LeftChannelPeakVolume = 1000})
             frames.Add(New ID3v23ReverbFrame() With {.ReverbLeftMS = 400, .PremixRightToLeft = 3})
+            frames.Add(New ID3v23DurationHoursMinutesFrame(New TimeSpan(1, 2, 5, 0)))
             Dim image As New Bitmap(3, 2)
             image.SetPixel(0, 0, Color.Red) : image.SetPixel(2, 1, Color.Blue)
             frames.Add(New ID3v23PictureFrame(image, PictureTypes.CoverFront, "cover", TextEncodingTypes.ISO88591))
@@ -71,11 +72,36 @@ Public Class FrameTests
             Assert.Equal({300S, 1000S}, {volume.RightChannelRelativeVolumeChange, volume.LeftChannelPeakVolume})
             Dim reverb = FirstFrame(Of ID3v23ReverbFrame)(reread, ID3v2FrameTypes.ID3v23Reverb)
             Assert.Equal({400, 3}, {CInt(reverb.ReverbLeftMS), CInt(reverb.PremixRightToLeft)})
+            Dim duration = FirstFrame(Of ID3v2DurationHoursMinutesFrame)(reread, ID3v2FrameTypes.ID3v23DurationHoursMinutes)
+            Assert.Equal(New TimeSpan(1, 2, 5, 0), duration.Duration)
+            Assert.Contains(": 26:05", duration.ToString())
             Dim picture = FirstFrame(Of ID3v23PictureFrame)(reread, ID3v2FrameTypes.ID3v23Picture)
             Assert.Equal({"cover", "image/bmp"}, {picture.Description, picture.MIMEType})
             Assert.Equal(New Size(3, 2), picture.Picture.Size)
             Assert.Equal(Color.Red.ToArgb(), picture.Picture.GetPixel(0, 0).ToArgb())
             Assert.Equal(Color.Blue.ToArgb(), picture.Picture.GetPixel(2, 1).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FramesWithoutTheirOptionalPartsSurviveAWrite()
+        Dim rating As Byte() = Join(Latin1Bytes("me@example.org" & ChrW(0)), New Byte() {196})
+        Dim address As Byte() = Join(New Byte() {0, 0}, Latin1Bytes("http://example.org/"))
+        Dim eightBitVolume As Byte() = {0, 8, 1, 2, 3, 4}
+        Using file As New Mp3File(ID3v23Tag(Frame23("POPM", rating), Frame23("WXXX", address), Frame23("RVAD", eightBitVolume)), Frames(2))
+            Dim tags As UltraID3 = ReadTags(file)
+            Assert.IsType(Of ID3v2UnsupportedRelativeVolumeAdjustmentFormatException)(Assert.Single(tags.GetExceptions()))
+            FirstFrame(Of ID3v23RelativeVolumeAdjustmentFrame)(tags, ID3v2FrameTypes.ID3v23RelativeVolumeAdjustment).RightChannelRelativeVolumeChange = 5
+            tags.ID3v2Tag.Frames.Add(New ID3v23CompactDiscIdentifierFrame())
+            tags.Write()
+
+            Dim reread As UltraID3 = ReadTags(file)
+            Assert.Empty(reread.GetExceptions())
+            Dim popularity = FirstFrame(Of ID3v23PopularimeterFrame)(reread, ID3v2FrameTypes.ID3v23Popularimeter)
+            Assert.Equal({"me@example.org", "196"}, {popularity.EMailAddress, popularity.Rating.ToString()})
+            Assert.Null(popularity.Counter)
+            Assert.Equal("http://example.org/", FirstFrame(Of ID3v2UserDefinedWebAddressFrame)(reread, ID3v2FrameTypes.ID3v23UserDefinedWebAddress).WebAddress)
+            Assert.Equal(5S, FirstFrame(Of ID3v23RelativeVolumeAdjustmentFrame)(reread, ID3v2FrameTypes.ID3v23RelativeVolumeAdjustment).RightChannelRelativeVolumeChange)
         End Using
     End Sub
 
@@ -121,6 +147,36 @@ Public Class FrameTests
             Assert.Equal({GetType(ID3v2InvalidUnicodeByteOrderException), GetType(ID3v2UnsupportedUnicodeByteOrderException), GetType(ID3v2InvalidTextEncodingException)}, problems.Select(Function(p) p.GetType()))
             Assert.Equal({"", "", "Artist"}, {tags.Title, tags.Album, tags.Artist})
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub GenreReferencesAreLookedUpAndABadOneIsRecorded()
+        Using references As New Mp3File(ID3v23Tag(TextFrame23("TCON", "(17)(31)")), Frames(2)), decimalNumber As New Mp3File(ID3v23Tag(TextFrame23("TCON", "17.5")), Frames(2))
+            Assert.Equal("Rock, Trance", ReadTags(references).Genre)
+            Dim tags As UltraID3 = ReadTags(decimalNumber)
+            Assert.IsType(Of ID3InvalidGenreException)(Assert.Single(tags.GetExceptions()))
+            Assert.Equal("", tags.Genre)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PeopleAndLyricsAreRemovedByTheirTextAndAddsNameTheirSortedRow()
+        Dim people As InvolvedPersonCollection = New ID3v23InvolvedPeopleListFrame("Zoe", "mix").InvolvedPersonList
+        Dim lyrics As SynchronizedLyricCollection = New ID3v23SynchronizedLyricsFrame().SynchronizedLyrics
+        lyrics.Add("later", 2000)
+        Dim changes As New List(Of ComponentModel.ListChangedEventArgs)
+        AddHandler people.ListChanged, Sub(sender, e) changes.Add(e)
+        AddHandler lyrics.ListChanged, Sub(sender, e) changes.Add(e)
+        people.Add("Ann", "producer")
+        lyrics.Add("sooner", 1000)
+        Assert.Equal({0, 0}, changes.Select(Function(e) e.NewIndex))
+        CType(people, IList)(1) = New ID3v23InvolvedPeopleListFrame("Bob", "bass").InvolvedPersonList(0)
+        Assert.Equal(ComponentModel.ListChangedType.ItemChanged, changes.Last().ListChangedType)
+        people.Remove("Ann")
+        lyrics.Remove("later")
+        Assert.Equal({"Bob", "sooner"}, {people(0).PersonName, lyrics(0).Lyric})
+        Assert.Equal({1, 1}, {people.Count, lyrics.Count})
+        Assert.False(CType(people, ComponentModel.IBindingList).AllowNew OrElse CType(lyrics, ComponentModel.IBindingList).AllowNew)
     End Sub
 
     <Fact>
@@ -194,17 +250,20 @@ Public Class FrameTests
         Dim lyrics As Byte() = Join(New Byte() {0}, Latin1Bytes("eng" & ChrW(0) & "words"))
         Dim fileID As Byte() = Join(Latin1Bytes("id" & ChrW(0)), New Byte() {7})
         Dim userAddress As Byte() = Join(New Byte() {0}, Latin1Bytes("home" & ChrW(0) & "http://example.org/"))
-        Using v23 As New Mp3File(ID3v23Tag(Frame23("USLT", lyrics), Frame23("UFID", fileID), Frame23("WOAS", Latin1Bytes("http://source/"))), Frames(2)),
-              v22 As New Mp3File(ID3v22Tag(TextFrame22("TP1", "Artist"), Frame22("ULT", lyrics), Frame22("UFI", fileID), Frame22("WAS", Latin1Bytes("http://source/")), Frame22("WXX", userAddress)), Frames(2))
+        Using v23 As New Mp3File(ID3v23Tag(Frame23("USLT", lyrics), Frame23("UFID", fileID), Frame23("WOAS", Latin1Bytes("http://source/")), TextFrame23("TOPE", "First")), Frames(2)),
+              v22 As New Mp3File(ID3v22Tag(TextFrame22("TP1", "Artist"), Frame22("ULT", lyrics), Frame22("UFI", fileID), Frame22("WAS", Latin1Bytes("http://source/")), Frame22("WXX", userAddress), TextFrame22("TOA", "First"),
+                                           Frame22("WCM", Latin1Bytes("http://shop/")), Frame22("WCP", Latin1Bytes("http://legal/")), Frame22("WPB", Latin1Bytes("http://label/"))), Frames(2))
             For Each file As Mp3File In {v23, v22}
                 Dim frames As ID3FrameCollection = ReadTags(file).ID3v2Tag.Frames
                 Assert.Equal(1, frames.GetFrames(CommonMultipleInstanceID3v2FrameTypes.UnsyncedLyrics).Count)
                 Assert.Equal(1, frames.GetFrames(CommonMultipleInstanceID3v2FrameTypes.UniqueFileID).Count)
                 Assert.Equal("http://source/", CType(frames.GetFrame(CommonSingleInstanceID3v2FrameTypes.OfficialAudioSourceWebAddress), ID3v2WebAddressFrame).WebAddress)
+                Assert.Equal("First", CType(frames.GetFrame(CommonSingleInstanceID3v2FrameTypes.OriginalArtist), ID3v2OriginalArtistFrame).OriginalArtist)
             Next
             Dim v22Frames As ID3FrameCollection = ReadTags(v22).ID3v2Tag.Frames
+            Assert.Equal({1, 1, 1}, {ID3v2FrameTypes.ID3v22CommercialInformationWebAddress, ID3v2FrameTypes.ID3v22CopyrightInformationWebAddress, ID3v2FrameTypes.ID3v22PublisherWebAddress}.Select(Function(type) v22Frames.GetFrames(type).Count))
             v22Frames.Remove(CommonID3v2FrameTypes.Artist)
-            Assert.Equal(4, v22Frames.Count)
+            Assert.Equal(8, v22Frames.Count)
         End Using
     End Sub
 
@@ -213,6 +272,7 @@ Public Class FrameTests
         Using v23 As New Mp3File(ID3v23Tag(TextFrame23("TORY", "1977")), Frames(2)), v22 As New Mp3File(ID3v22Tag(TextFrame22("TOR", "1970")), Frames(2)), bad As New Mp3File(ID3v23Tag(TextFrame23("TORY", "19x7")), Frames(2))
             Assert.Equal(1977S, FirstFrame(Of ID3v2OriginalYearFrame)(ReadTags(v23), ID3v2FrameTypes.ID3v23OriginalYear).OriginalYear)
             Assert.Equal(1970S, FirstFrame(Of ID3v2OriginalYearFrame)(ReadTags(v22), ID3v2FrameTypes.ID3v22OriginalYear).OriginalYear)
+            Assert.Equal(1984S, New ID3v23OriginalYearFrame("1984").OriginalYear)
             Dim badTags As UltraID3 = ReadTags(bad)
             Assert.Contains("('19x7')", Assert.IsType(Of ID3v2OriginalYearFormatException)(Assert.Single(badTags.GetExceptions())).Message)
             Assert.Null(FirstFrame(Of ID3v2OriginalYearFrame)(badTags, ID3v2FrameTypes.ID3v23OriginalYear).OriginalYear)

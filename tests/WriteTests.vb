@@ -96,7 +96,7 @@ Public Class WriteTests
     Public Sub OneUnexpectedErrorIsRethrownAsItself()
         Using file As New Mp3File(Frames(2), ID3v1Tag("T"))
             Dim tags As UltraID3 = ReadTags(file)
-            Assert.Throws(Of ID3UnexpectedException)(Sub() tags.TrackNum = Nothing)
+            Assert.Throws(Of ID3UnexpectedException)(Sub() tags.TrackNum = -1S)
         End Using
     End Sub
 
