@@ -1,1251 +1,360 @@
-Imports System
-Imports System.IO
-Imports System.Text
-
-#Region "ID3v2Frame"
-
 ''' <summary>
-''' Base of every tag frame. The type, ID, name, description and version are fixed when the
-''' frame is built and have no setters. Subclasses supply the text shown by ToString, the IsSet
-''' test and the bytes written by GetFrameBytes.
+''' Identifies every ID3v2 frame type, by tag version.
 ''' </summary>
-Public MustInherit Class ID3v2Frame
-
-    Inherits MetaData
-
-#Region "Constructor"
-
-    Protected Sub New(ByVal frameType As ID3v2FrameTypes, ByVal frameID As String, ByVal frameName As String, ByVal frameDescription As String, ByVal tagVersion As ID3v2TagVersions)
-        MyBase.New()
-
-
-        m_FrameType = frameType
-
-
-        ' The common category is worked out once, here. FrameType cannot change afterwards, so
-        ' the stored value never goes stale.
-        m_CommonFrameType = ID3v2Frame.GetCommonID3v2FrameType(frameType)
-
-
-        m_FrameID = frameID
-
-
-        m_FrameName = frameName
-
-
-        m_FrameDescription = frameDescription
-
-
-        m_TagVersion = tagVersion
-
-
-    End Sub
-
-#End Region
-
-#Region "Methods"
-
-    Public MustOverride Overrides Function ToString() As String
-
-
-    ''' <summary>
-    ''' Maps the v2.3 and v2.2 variants of a frame to one version-independent category, so
-    ''' callers can compare frames across tag versions. Types listed together at the end have no
-    ''' shared category and return NotApplicable.
-    ''' </summary>
-    Public Shared Function GetCommonID3v2FrameType(ByVal frameType As ID3v2FrameTypes) As CommonID3v2FrameTypes
-
-
-        Select Case frameType
-
-
-            Case ID3v2FrameTypes.ID3v23Artist, ID3v2FrameTypes.ID3v22Artist
-
-
-                Return CommonID3v2FrameTypes.Artist
-
-            Case ID3v2FrameTypes.ID3v23Album, ID3v2FrameTypes.ID3v22Album
-
-
-                Return CommonID3v2FrameTypes.Album
-
-            Case ID3v2FrameTypes.ID3v23Year, ID3v2FrameTypes.ID3v22Year
-
-
-                Return CommonID3v2FrameTypes.Year
-
-            Case ID3v2FrameTypes.ID3v23Genre, ID3v2FrameTypes.ID3v22Genre
-
-
-                Return CommonID3v2FrameTypes.Genre
-
-            Case ID3v2FrameTypes.ID3v23AudioEncryption, ID3v2FrameTypes.ID3v22AudioEncryption
-
-
-                Return CommonID3v2FrameTypes.AudioEncryption
-
-            Case ID3v2FrameTypes.ID3v23Picture, ID3v2FrameTypes.ID3v22Picture
-
-
-                Return CommonID3v2FrameTypes.Picture
-
-            Case ID3v2FrameTypes.ID3v23Comments, ID3v2FrameTypes.ID3v22Comments
-
-
-                Return CommonID3v2FrameTypes.Comments
-
-            Case ID3v2FrameTypes.ID3v23Equalization, ID3v2FrameTypes.ID3v22Equalization
-
-
-                Return CommonID3v2FrameTypes.Equalization
-
-            Case ID3v2FrameTypes.ID3v23EventTimingCodes, ID3v2FrameTypes.ID3v22EventTimingCodes
-
-
-                Return CommonID3v2FrameTypes.EventTimingCodes
-
-            Case ID3v2FrameTypes.ID3v23GeneralEncapsulatedObject, ID3v2FrameTypes.ID3v22GeneralEncapsulatedObject
-
-
-                Return CommonID3v2FrameTypes.GeneralEncapsulatedObject
-
-            Case ID3v2FrameTypes.ID3v23InvolvedPeopleList, ID3v2FrameTypes.ID3v22InvolvedPeopleList
-
-
-                Return CommonID3v2FrameTypes.InvolvedPeopleList
-
-            Case ID3v2FrameTypes.ID3v23LinkedInformation, ID3v2FrameTypes.ID3v22LinkedInformation
-
-
-                Return CommonID3v2FrameTypes.LinkedInformation
-
-            Case ID3v2FrameTypes.ID3v23CompactDiscIdentifier, ID3v2FrameTypes.ID3v22CompactDiscIdentifier
-
-
-                Return CommonID3v2FrameTypes.CompactDiscIdentifier
-
-            Case ID3v2FrameTypes.ID3v23MPEGLocationLookupTable, ID3v2FrameTypes.ID3v22MPEGLocationLookupTable
-
-
-                Return CommonID3v2FrameTypes.MPEGLocationLookupTable
-
-            Case ID3v2FrameTypes.ID3v23PlayCounter, ID3v2FrameTypes.ID3v22PlayCounter
-
-
-                Return CommonID3v2FrameTypes.PlayCounter
-
-            Case ID3v2FrameTypes.ID3v23Popularimeter, ID3v2FrameTypes.ID3v22Popularimeter
-
-
-                Return CommonID3v2FrameTypes.Popularimeter
-
-            Case ID3v2FrameTypes.ID3v23RecommendedBufferSize, ID3v2FrameTypes.ID3v22RecommendedBufferSize
-
-
-                Return CommonID3v2FrameTypes.RecommendedBufferSize
-
-            Case ID3v2FrameTypes.ID3v23RelativeVolumeAdjustment, ID3v2FrameTypes.ID3v22RelativeVolumeAdjustment
-
-
-                Return CommonID3v2FrameTypes.RelativeVolumeAdjustment
-
-            Case ID3v2FrameTypes.ID3v23Reverb, ID3v2FrameTypes.ID3v22Reverb
-
-
-                Return CommonID3v2FrameTypes.Reverb
-
-            Case ID3v2FrameTypes.ID3v23SynchronizedLyrics, ID3v2FrameTypes.ID3v22SynchronizedLyrics
-
-
-                Return CommonID3v2FrameTypes.SynchronizedLyrics
-
-            Case ID3v2FrameTypes.ID3v23SynchronizedTempoCodes, ID3v2FrameTypes.ID3v22SynchronizedTempoCodes
-
-
-                Return CommonID3v2FrameTypes.SynchronizedTempoCodes
-
-            Case ID3v2FrameTypes.ID3v23BeatsPerMinute, ID3v2FrameTypes.ID3v22BeatsPerMinute
-
-
-                Return CommonID3v2FrameTypes.BeatsPerMinute
-
-            Case ID3v2FrameTypes.ID3v23Composers, ID3v2FrameTypes.ID3v22Composers
-
-
-                Return CommonID3v2FrameTypes.Composers
-
-            Case ID3v2FrameTypes.ID3v23CopyrightMessage, ID3v2FrameTypes.ID3v22CopyrightMessage
-
-
-                Return CommonID3v2FrameTypes.CopyrightMessage
-
-            Case ID3v2FrameTypes.ID3v23RecordingDayMonth, ID3v2FrameTypes.ID3v22RecordingDayMonth
-
-
-                Return CommonID3v2FrameTypes.RecordingDayMonth
-
-            Case ID3v2FrameTypes.ID3v23PlayListDelayMilliseconds, ID3v2FrameTypes.ID3v22PlayListDelayMilliseconds
-
-
-                Return CommonID3v2FrameTypes.PlayListDelayMilliseconds
-
-            Case ID3v2FrameTypes.ID3v23EncodedBy, ID3v2FrameTypes.ID3v22EncodedBy
-
-
-                Return CommonID3v2FrameTypes.EncodedBy
-
-            Case ID3v2FrameTypes.ID3v23Lyricist, ID3v2FrameTypes.ID3v22Lyricist
-
-
-                Return CommonID3v2FrameTypes.Lyricist
-
-            Case ID3v2FrameTypes.ID3v23FileType, ID3v2FrameTypes.ID3v22FileType
-
-
-                Return CommonID3v2FrameTypes.FileType
-
-            Case ID3v2FrameTypes.ID3v23DurationHoursMinutes, ID3v2FrameTypes.ID3v22DurationHoursMinutes
-
-
-                Return CommonID3v2FrameTypes.DurationHoursMinutes
-
-            Case ID3v2FrameTypes.ID3v23ContentGroupDescription, ID3v2FrameTypes.ID3v22ContentGroupDescription
-
-
-                Return CommonID3v2FrameTypes.ContentGroupDescription
-
-            Case ID3v2FrameTypes.ID3v23Title, ID3v2FrameTypes.ID3v22Title
-
-
-                Return CommonID3v2FrameTypes.Title
-
-            Case ID3v2FrameTypes.ID3v23Subtitle, ID3v2FrameTypes.ID3v22Subtitle
-
-
-                Return CommonID3v2FrameTypes.Subtitle
-
-            Case ID3v2FrameTypes.ID3v23InitialKey, ID3v2FrameTypes.ID3v22InitialKey
-
-
-                Return CommonID3v2FrameTypes.InitialKey
-
-            Case ID3v2FrameTypes.ID3v23Languages, ID3v2FrameTypes.ID3v22Languages
-
-
-                Return CommonID3v2FrameTypes.Languages
-
-            Case ID3v2FrameTypes.ID3v23DurationMilliseconds, ID3v2FrameTypes.ID3v22DurationMilliseconds
-
-
-                Return CommonID3v2FrameTypes.DurationMilliseconds
-
-            Case ID3v2FrameTypes.ID3v23MediaType, ID3v2FrameTypes.ID3v22MediaType
-
-
-                Return CommonID3v2FrameTypes.MediaType
-
-            Case ID3v2FrameTypes.ID3v23OriginalAlbum, ID3v2FrameTypes.ID3v22OriginalAlbum
-
-
-                Return CommonID3v2FrameTypes.OriginalAlbum
-
-            Case ID3v2FrameTypes.ID3v23OriginalFileName, ID3v2FrameTypes.ID3v22OriginalFileName
-
-
-                Return CommonID3v2FrameTypes.OriginalFileName
-
-            Case ID3v2FrameTypes.ID3v23OriginalLyricist, ID3v2FrameTypes.ID3v22OriginalLyricist
-
-
-                Return CommonID3v2FrameTypes.OriginalLyricist
-
-            Case ID3v2FrameTypes.ID3v23OriginalArtist, ID3v2FrameTypes.ID3v22OriginalArtist
-
-
-                Return CommonID3v2FrameTypes.OriginalArtist
-
-            Case ID3v2FrameTypes.ID3v23OriginalYear, ID3v2FrameTypes.ID3v22OriginalYear
-
-
-                Return CommonID3v2FrameTypes.OriginalYear
-
-            Case ID3v2FrameTypes.ID3v23Band, ID3v2FrameTypes.ID3v22Band
-
-
-                Return CommonID3v2FrameTypes.Band
-
-            Case ID3v2FrameTypes.ID3v23Conductor, ID3v2FrameTypes.ID3v22Conductor
-
-
-                Return CommonID3v2FrameTypes.Conductor
-
-            Case ID3v2FrameTypes.ID3v23InterpretedBy, ID3v2FrameTypes.ID3v22InterpretedBy
-
-
-                Return CommonID3v2FrameTypes.InterpretedBy
-
-            Case ID3v2FrameTypes.ID3v23PartOfSet, ID3v2FrameTypes.ID3v22PartOfSet
-
-
-                Return CommonID3v2FrameTypes.PartOfSet
-
-            Case ID3v2FrameTypes.ID3v23Publisher, ID3v2FrameTypes.ID3v22Publisher
-
-
-                Return CommonID3v2FrameTypes.Publisher
-
-            Case ID3v2FrameTypes.ID3v23TrackNum, ID3v2FrameTypes.ID3v22TrackNum
-
-
-                Return CommonID3v2FrameTypes.TrackNum
-
-            Case ID3v2FrameTypes.ID3v23RecordingDates, ID3v2FrameTypes.ID3v22RecordingDates
-
-
-                Return CommonID3v2FrameTypes.RecordingDates
-
-            Case ID3v2FrameTypes.ID3v23SizeBytes, ID3v2FrameTypes.ID3v22SizeBytes
-
-
-                Return CommonID3v2FrameTypes.SizeBytes
-
-            Case ID3v2FrameTypes.ID3v23InternationalStandardRecordingCode, ID3v2FrameTypes.ID3v22InternationalStandardRecordingCode
-
-
-                Return CommonID3v2FrameTypes.InternationalStandardRecordingCode
-
-            Case ID3v2FrameTypes.ID3v23EncoderSettings, ID3v2FrameTypes.ID3v22EncoderSettings
-
-
-                Return CommonID3v2FrameTypes.EncoderSettings
-
-            Case ID3v2FrameTypes.ID3v23UserDefinedText, ID3v2FrameTypes.ID3v22UserDefinedText
-
-
-                Return CommonID3v2FrameTypes.UserDefinedText
-
-            Case ID3v2FrameTypes.ID3v23UniqueFileID, ID3v2FrameTypes.ID3v22UniqueFileID
-
-
-                Return CommonID3v2FrameTypes.UniqueFileID
-
-            Case ID3v2FrameTypes.ID3v23UnsyncedLyrics, ID3v2FrameTypes.ID3v22UnsyncedLyrics
-
-
-                Return CommonID3v2FrameTypes.UnsyncedLyrics
-
-            Case ID3v2FrameTypes.ID3v23CommercialInformationWebAddress, ID3v2FrameTypes.ID3v22CommercialInformationWebAddress
-
-
-                Return CommonID3v2FrameTypes.CommercialInformationWebAddress
-
-            Case ID3v2FrameTypes.ID3v23CopyrightInformationWebAddress, ID3v2FrameTypes.ID3v22CopyrightInformationWebAddress
-
-
-                Return CommonID3v2FrameTypes.CopyrightInformationWebAddress
-
-            Case ID3v2FrameTypes.ID3v23OfficialAudioFileWebAddress, ID3v2FrameTypes.ID3v22OfficialAudioFileWebAddress
-
-
-                Return CommonID3v2FrameTypes.OfficialAudioFileWebAddress
-
-            Case ID3v2FrameTypes.ID3v23OfficialArtistWebAddress, ID3v2FrameTypes.ID3v22OfficialArtistWebAddress
-
-
-                Return CommonID3v2FrameTypes.OfficialArtistWebAddress
-
-            Case ID3v2FrameTypes.ID3v23OfficialAudioSourceWebAddress, ID3v2FrameTypes.ID3v22OfficialAudioSourceWebAddress
-
-
-                Return CommonID3v2FrameTypes.OfficialAudioSourceWebAddress
-
-            Case ID3v2FrameTypes.ID3v23PublisherWebAddress, ID3v2FrameTypes.ID3v22PublisherWebAddress
-
-
-                Return CommonID3v2FrameTypes.PublisherWebAddress
-
-            ' These frame kinds are marked as having no common category. A new frame type with
-            ' no shared meaning belongs in this list rather than being left unmatched.
-            Case ID3v2FrameTypes.ID3v22EncryptedMeta, _
-                ID3v2FrameTypes.ID3v23NonStandard, _
-                ID3v2FrameTypes.ID3v22NonStandard, _
-                ID3v2FrameTypes.ID3v23UserDefinedWebAddress, _
-                ID3v2FrameTypes.ID3v22UserDefinedWebAddress, _
-                ID3v2FrameTypes.ID3v23OfficialInternetRadioStationWebAddress, _
-                ID3v2FrameTypes.ID3v23TermsOfUse, _
-                ID3v2FrameTypes.ID3v23PaymentWebAddress, _
-                ID3v2FrameTypes.ID3v23InternetRadioStationName, _
-                ID3v2FrameTypes.ID3v23InternetRadioStationOwner, _
-                ID3v2FrameTypes.ID3v23FileOwner, _
-                ID3v2FrameTypes.ID3v23Ownership, _
-                ID3v2FrameTypes.ID3v23Private, _
-                ID3v2FrameTypes.ID3v23Commercial, _
-                ID3v2FrameTypes.ID3v23GroupIdentificationRegistration, _
-                ID3v2FrameTypes.ID3v23PositionSychronization, _
-                ID3v2FrameTypes.ID3v23EncryptionMethodRegistration
-                Return CommonID3v2FrameTypes.NotApplicable
-
-        End Select
-
-
-    End Function
-
-#End Region
-
-#Region "Properties"
-
-    ''' <summary>
-    ''' Each subclass decides what counts as set. The undecoded frames below, for example, count
-    ''' as set when they hold at least one byte.
-    ''' </summary>
-    Public MustOverride ReadOnly Property IsSet() As Boolean
-
-
-    Public ReadOnly Property FrameID() As String
-        Get
-            Return m_FrameID
-        End Get
-
-    End Property
-
-    Public ReadOnly Property FrameType() As ID3v2FrameTypes
-        Get
-            Return m_FrameType
-        End Get
-
-    End Property
-
-    Public ReadOnly Property CommonFrameType() As CommonID3v2FrameTypes
-        Get
-            Return m_CommonFrameType
-        End Get
-
-    End Property
-
-    Public ReadOnly Property FrameName() As String
-        Get
-            Return m_FrameName
-        End Get
-
-    End Property
-
-    Public ReadOnly Property FrameDescription() As String
-        Get
-            Return m_FrameDescription
-        End Get
-
-    End Property
-
-    Public ReadOnly Property Version() As ID3v2TagVersions
-        Get
-            Return m_TagVersion
-        End Get
-
-    End Property
-
-    ''' <summary>
-    ''' Holds problems found while decoding, so a bad frame is kept and reported instead of
-    ''' stopping the read. Only code in this assembly can replace the collection.
-    ''' </summary>
-    Public Property Exceptions() As ID3TagExceptionCollection
-        Get
-            Return m_Exceptions
-        End Get
-        Friend Set(ByVal value As ID3TagExceptionCollection)
-            m_Exceptions = value
-        End Set
-    End Property
-
-    ''' <summary>
-    ''' Every frame carries ID3v23FrameFlags, whatever its Version.
-    ''' </summary>
-    Public Property FrameFlags() As ID3v23FrameFlags
-        Get
-            Return m_FrameFlags
-        End Get
-        Set(ByVal value As ID3v23FrameFlags)
-            m_FrameFlags = value
-        End Set
-    End Property
-
-#End Region
-
-#Region "Fields"
-
-    Private m_FrameType As ID3v2FrameTypes
-
-
-    Private m_CommonFrameType As CommonID3v2FrameTypes
-
-
-    Private m_FrameID As String
-
-
-    Private m_FrameName As String
-
-
-    Private m_FrameDescription As String
-
-
-    ''' <summary>
-    ''' Both collections are created by field initializers. These run inside this constructor
-    ''' before any derived constructor body, so derived constructors can use Exceptions straight
-    ''' away.
-    ''' </summary>
-    Private m_FrameFlags As ID3v23FrameFlags = New ID3v23FrameFlags
-
-
-    Private m_Exceptions As ID3TagExceptionCollection = New ID3TagExceptionCollection
-
-
-    Private m_TagVersion As ID3v2TagVersions
-
-
-#End Region
-
-#Region "FrameIOMethodsIFF"
-
-    ''' <summary>
-    ''' Returns the frame body only. For text frames this is the encoding byte followed by the
-    ''' text; no frame header is added here.
-    ''' </summary>
-    Friend MustOverride Function GetFrameBytes() As Byte()
-
-
-#End Region
-
-End Class
-
-#End Region
-#Region "ID3v2.3Frames"
-
-''' <summary>
-''' The v2.3 frames below differ from their shared base only in the constants they pass in.
-''' Those are Const, so they can be used in the MyBase.New call, where instance fields are not
-''' yet available.
-''' </summary>
-Public Class ID3v23ComposersFrame
-
-    Inherits ID3v2ComposersFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    ''' <summary>
-    ''' With no encoding given, the frame starts as ASCII.
-    ''' </summary>
-    Public Sub New()
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, TextEncodingTypes.ISO88591)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal composer As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, composer)
-    End Sub
-
-    Public Sub New(ByVal composers As ComposerCollection)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, composers)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23Composers
-
-
-    Private Const m_FrameID As String = "TCOM"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-
-Public Class ID3v23ConductorFrame
-
-    Inherits ID3v2ConductorFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal conductor As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, conductor)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23Conductor
-
-
-    Private Const m_FrameID As String = "TPE3"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-Public Class ID3v23ContentGroupDescriptionFrame
-
-    Inherits ID3v2ContentGroupDescriptionFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal contentGroupDescription As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, contentGroupDescription)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23ContentGroupDescription
-
-
-    Private Const m_FrameID As String = "TIT1"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-Public Class ID3v23CopyrightInformationWebAddressFrame
-
-    Inherits ID3v2CopyrightInformationWebAddressFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New()
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion)
-    End Sub
-
-    Public Sub New(ByVal webAddress As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, webAddress)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23CopyrightInformationWebAddress
-
-
-    Private Const m_FrameID As String = "WCOP"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-Public Class ID3v23CopyrightMessageFrame
-
-    Inherits ID3v2CopyrightMessageFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal copyrightMessage As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, copyrightMessage)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23CopyrightMessage
-
-
-    Private Const m_FrameID As String = "TCOP"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-Public Class ID3v23DurationHoursMinutesFrame
-
-    Inherits ID3v2DurationHoursMinutesFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion)
-        Me.TextEncodingType = textEncodingType
-    End Sub
-
-    Public Sub New(ByVal duration As TimeSpan)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, duration)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23DurationHoursMinutes
-
-
-    Private Const m_FrameID As String = "TIME"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-Public Class ID3v23DurationMillisecondsFrame
-
-    Inherits ID3v2DurationMillisecondsFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New()
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion)
-    End Sub
-
-    Public Sub New(ByVal durationMilliseconds As Long)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, durationMilliseconds)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23DurationMilliseconds
-
-
-    Private Const m_FrameID As String = "TLEN"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-Public Class ID3v23EncodedByFrame
-
-    Inherits ID3v2EncodedByFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal encodedBy As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, encodedBy)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23EncodedBy
-
-
-    Private Const m_FrameID As String = "TENC"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-
-Public Class ID3v23EncoderSettingsFrame
-
-    Inherits ID3v2EncoderSettingsFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal encoderSettings As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, encoderSettings)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23EncoderSettings
-
-
-    Private Const m_FrameID As String = "TSSE"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-End Class
-
-Public Class ID3v23EncryptedCompressedFrame
-
-    Inherits ID3v2Frame
-
-#Region "Constructors"
-
-    ''' <summary>
-    ''' One class serves any encrypted or compressed frame. The caller supplies the type and ID,
-    ''' and the payload is kept as it was read.
-    ''' </summary>
-    Friend Sub New(ByVal frameType As ID3v2FrameTypes, ByVal frameID As String, ByVal bytes As Byte())
-        MyBase.New(frameType, frameID, m_FrameName, m_FrameDescription, m_TagVersion)
-        Me.m_FrameID = frameID     'Have to set this here because Me.FrameID is read only
-        Me.m_bytes = bytes
-    End Sub
-
-#End Region
-
-#Region "Methods"
-
-    Public Overrides Function ToString() As String
-        Return String.Format("Frame Description: {0}; Size: {1}", MyBase.FrameType, Me.m_bytes.Length)
-    End Function
-
-    ''' <summary>
-    ''' Returns the stored array itself, not a copy. Changing it changes what this frame writes.
-    ''' </summary>
-    Friend Overrides Function GetFrameBytes() As Byte()
-        Return Me.m_bytes
-    End Function
-
-#End Region
-
-#Region "Properties"
-
-    Public Overrides ReadOnly Property IsSet() As Boolean
-        Get
-            ' A frame built from a zero-length array is not set. A Nothing array would throw
-            ' here.
-            Return Me.m_bytes.Length > 0
-        End Get
-    End Property
-
-    Public ReadOnly Property FrameBytes() As Byte()
-        Get
-            Return Me.m_bytes
-        End Get
-    End Property
-
-#End Region
-
-#Region "Fields"
-
-    Private m_FrameID As String
-
-
-    Private Const m_FrameName As String = "Encrypted/Compressed"
-
-
-    Private Const m_FrameDescription As String = "Encrypted and/or compressed"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-    Private m_bytes As Byte()
-
-
-#End Region
-
-End Class
-
-''' <summary>
-''' Has only a Friend constructor from bytes. Outside this assembly the frame can be read but
-''' not created from values.
-''' </summary>
-Public Class ID3v23EncryptionMethodRegistrationFrame
-
-    Inherits ID3v23UnableToDecodeYetFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, bytes)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23EncryptionMethodRegistration
-
-
-    Private Const m_FrameID As String = "ENCR"
-
-
-    Private Const m_FrameName As String = "Encryption Method"
-
-
-    Private Const m_FrameDescription As String = "Encryption method registration"
-
-
-#End Region
-
-End Class
-
-''' <summary>
-''' Kept undecoded. The bytes read are the bytes written back.
-''' </summary>
-Public Class ID3v23EqualizationFrame
-
-    Inherits ID3v23UnableToDecodeYetFrame
-
-#Region "Constructors"
-
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, bytes)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23Equalization
-
-
-    Private Const m_FrameID As String = "EQUA"
-
-
-    Private Const m_FrameName As String = "Equalization"
-
-
-    Private Const m_FrameDescription As String = "Equalization"
-
-
-#End Region
-
-End Class
-
-
-''' <summary>
-''' Kept undecoded, like the equalization frame.
-''' </summary>
-Public Class ID3v23EventTimingCodesFrame
-
-    Inherits ID3v23UnableToDecodeYetFrame
-#Region "Constructors"
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, bytes)
-    End Sub
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23EventTimingCodes
-
-
-    Private Const m_FrameID As String = "ETCO"
-
-
-    Private Const m_FrameName As String = "Event Timing"
-
-
-    Private Const m_FrameDescription As String = "Event timing codes"
-
-
-#End Region
-
-End Class
-
-''' <summary>
-''' A text frame whose value is exposed as FileOwner. FileOwner and Text are the same storage.
-''' </summary>
-Public Class ID3v23FileOwnerFrame
-    Inherits ID3v2TextEncodingFrame
-#Region "Constructors"
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_FrameName, m_FrameDescription, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_FrameName, m_FrameDescription, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal fileOwner As String)
-        ' The string constructor always starts with ASCII encoding. Change TextEncodingType
-        ' for text that ASCII cannot hold.
-        MyBase.New(m_FrameType, m_FrameID, m_FrameName, m_FrameDescription, m_TagVersion, TextEncodingTypes.ISO88591)
-        Me.Text = fileOwner
-    End Sub
-#End Region
-
-#Region "Properties"
-    Public Property FileOwner() As String
-        Get
-            Return Me.Text
-        End Get
-        Set(ByVal Value As String)
-            Me.Text = Value
-        End Set
-    End Property
-
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23FileOwner
-
-
-    Private Const m_FrameID As String = "TOWN"
-
-
-    Private Const m_FrameName As String = "File Owner"
-
-
-    Private Const m_FrameDescription As String = "File owner/licensee"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-
-End Class
-
-
-''' <summary>
-''' Base for frames laid out as one encoding byte followed by the text. The bytes constructor
-''' reads that layout and GetFrameBytes writes it back.
-''' </summary>
-Public MustInherit Class ID3v2TextEncodingFrame
-
-    Inherits ID3v2TextFrame
-
-#Region "Constructors"
-
-    Protected Sub New(ByVal frameType As ID3v2FrameTypes, ByVal frameID As String, ByVal frameName As String, ByVal frameDescription As String, ByVal tagVersion As ID3v2TagVersions)
-        MyBase.New(frameType, frameID, frameName, frameDescription, tagVersion)
-    End Sub
-
-    Protected Sub New(ByVal frameType As ID3v2FrameTypes, ByVal frameID As String, ByVal frameName As String, ByVal frameDescription As String, ByVal tagVersion As ID3v2TagVersions, ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(frameType, frameID, frameName, frameDescription, tagVersion)
-        Me.m_TextEncoding = textEncodingType
-
-
-    End Sub
-
-    ''' <summary>
-    ''' Decoding problems are added to Exceptions and the text falls back. The frame is still
-    ''' built, so one bad frame does not stop the rest of the tag.
-    ''' </summary>
-    Protected Sub New(ByVal frameType As ID3v2FrameTypes, ByVal frameID As String, ByVal frameName As String, ByVal frameDescription As String, ByVal tagVersion As ID3v2TagVersions, ByVal frameBytes As Byte())
-        MyBase.New(frameType, frameID, frameName, frameDescription, tagVersion)
-        Dim teType As TextEncodingTypes
-        ' A usable frame needs the encoding byte plus at least one text byte. An array of 0 or
-        ' 1 bytes gives empty text and an empty-frame entry. A Nothing array throws here.
-        If frameBytes.Length > 1 Then
-
-
-            ' Get Text Encoding type
-            teType = CType(frameBytes(0), TextEncodingTypes)
-            ' Set before decoding, so the original encoding byte is kept even when the text is
-            ' decoded as ASCII below. GetFrameBytes writes that byte back.
-            Me.TextEncodingType = teType
-            ' Get Text 
-            Dim frameText As String
-
-
-            Try
-
-
-                ' Offset 1 skips the encoding byte.
-                frameText = BytesToString(Me, frameBytes, 1, teType)
-
-
-            Catch iube As ID3v2InvalidUnicodeByteOrderException
-
-
-                ' A bad or unsupported byte-order mark leaves the text empty. The raw bytes
-                ' are not kept.
-                Exceptions.Add(iube)
-                frameText = String.Empty
-
-
-            Catch nse As ID3v2UnsupportedUnicodeByteOrderException
-
-
-                Exceptions.Add(nse)
-                frameText = String.Empty
-
-            Catch ise As ID3v2InvalidTextEncodingException
-                Exceptions.Add(ise)
-                ' An unknown encoding is retried as ASCII. This retry is outside the Try, so
-                ' an exception from it leaves the constructor.
-                frameText = BytesToString(Me, frameBytes, 1, TextEncodingTypes.ISO88591)
-
-            End Try
-            ' Trim nulls from end, if any
-            Me.Text = frameText.TrimEnd(Chr(0))
-
-        Else
-            ' Text is never left as Nothing, even when the frame data is empty.
-            Me.Text = String.Empty
-            Exceptions.Add(New ID3v2EmptyFrameDataException(Me))
-        End If
-    End Sub
-
-#End Region
-
-#Region "Properties"
-
-    Public Property TextEncodingType() As TextEncodingTypes
-        Get
-            Return Me.m_TextEncoding
-        End Get
-        Set(ByVal value As TextEncodingTypes)
-            Me.m_TextEncoding = value
-        End Set
-    End Property
-
-#End Region
-
-#Region "Fields"
-
-    Private m_TextEncoding As TextEncodingTypes
-
-
-#End Region
-
-#Region "Methods"
-
-    Public Overrides Function ToString() As String
-        Return String.Format("{0}: {1}; Text Encoding: {2}", FrameName, Me.Text.AsDisplayString(), Me.m_TextEncoding.ToString())
-    End Function
-
-
-#End Region
-
-#Region "FrameIOMethods"
-
-    Friend Overrides Function GetFrameBytes() As Byte()
-
-
-        Dim m As MemoryStream = New MemoryStream()
-        Dim bw As BinaryWriter = New BinaryWriter(m)
-        ' The text bytes are produced before anything is written, so the stream holds no
-        ' partial frame if GetTextBytes throws.
-        Dim textBytes As Byte() = StringToBytesNoTerminator(Me, Me.Text, Me.TextEncodingType)
-
-
-        With bw
-            ' The encoding byte comes first, matching the offset of 1 used when reading. CByte
-            ' throws OverflowException if the encoding value is outside 0 to 255.
-            .Write(CByte(TextEncodingType))
-            .Write(textBytes)
-        End With
-
-
-        Return m.ToArray()
-
-    End Function
-
-
-#End Region
-
-End Class
-
-''' <summary>
-''' Same pattern as the other v2.3 text frames. Only the type, ID and version constants differ.
-''' </summary>
-Public Class ID3v23FileTypeFrame
-
-    Inherits ID3v2FileTypeFrame
-#Region "Constructors"
-    Friend Sub New(ByVal bytes As Byte())
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, bytes)
-    End Sub
-
-    Public Sub New(ByVal textEncodingType As TextEncodingTypes)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, textEncodingType)
-    End Sub
-
-    Public Sub New(ByVal fileType As String)
-        MyBase.New(m_FrameType, m_FrameID, m_TagVersion, fileType)
-    End Sub
-#End Region
-
-#Region "Fields"
-
-    Private Const m_FrameType As ID3v2FrameTypes = ID3v2FrameTypes.ID3v23FileType
-
-
-    Private Const m_FrameID As String = "TFLT"
-
-
-    Private Const m_TagVersion As ID3v2TagVersions = ID3v2TagVersions.ID3v23
-
-
-#End Region
-
-End Class
-
-
-#End Region
+''' <remarks>Tags Version 2.3 are stored differently than Version 2.2 tags.</remarks>
+Public Enum ID3v2FrameTypes
+    ' Encrypted meta frame
+    ID3v22EncryptedMeta = 0
+
+    ' Lead Artist/Lead performer/Soloist
+    ID3v23Artist = 1
+    ' Lead artist(s)/Lead performer(s)/Soloist(s)/Performing group 
+    ID3v22Artist = 2
+
+    ' Album/Movie/Show title 
+    ID3v23Album = 3
+    ' Album/Movie/Show title 
+    ID3v22Album = 4
+
+    ' Year
+    ID3v23Year = 5
+    ' Year
+    ID3v22Year = 6
+
+    ' Genre
+    ID3v23Genre = 7
+    ' Content type 
+    ID3v22Genre = 8
+
+    ' Audio encryption
+    ID3v23AudioEncryption = 9
+    ' Audio encryption 
+    ID3v22AudioEncryption = 10
+
+    ' Picture 
+    ID3v23Picture = 11
+    ' Attached picture
+    ID3v22Picture = 12
+
+    ' Comments
+    ID3v23Comments = 13
+    ' Comments
+    ID3v22Comments = 14
+
+    ' Equalisation 
+    ID3v23Equalization = 15
+    ' Equalization 
+    ID3v22Equalization = 16
+
+    ' Event timing codes
+    ID3v23EventTimingCodes = 17
+    ' Event timing codes 
+    ID3v22EventTimingCodes = 18
+
+    ' General Encapsulated Object 
+    ID3v23GeneralEncapsulatedObject = 19
+    ' General encapsulated object 
+    ID3v22GeneralEncapsulatedObject = 20
+
+    ' Involved people list 
+    ID3v23InvolvedPeopleList = 21
+    ' Involved people list 
+    ID3v22InvolvedPeopleList = 22
+
+    ' Linked information
+    ID3v23LinkedInformation = 23
+    ' Linked information
+    ID3v22LinkedInformation = 24
+
+    ' Music CD identifier
+    ID3v23CompactDiscIdentifier = 25
+    ' Music CD identifier 
+    ID3v22CompactDiscIdentifier = 26
+
+    ' MPEG location lookup table 
+    ID3v23MPEGLocationLookupTable = 27
+    ' MPEG location lookup table 
+    ID3v22MPEGLocationLookupTable = 28
+
+    ' Play counter
+    ID3v23PlayCounter = 29
+    ' Play counter 
+    ID3v22PlayCounter = 30
+
+    ' Popularimeter (rating frame)
+    ID3v23Popularimeter = 31
+    ' Popularimeter 
+    ID3v22Popularimeter = 32
+
+    ' Recommended buffer size 
+    ID3v23RecommendedBufferSize = 33
+    ' Recommended buffer size 
+    ID3v22RecommendedBufferSize = 34
+
+    ' Relative volume adjustment 
+    ID3v23RelativeVolumeAdjustment = 35
+    ' Relative volume adjustment
+    ID3v22RelativeVolumeAdjustment = 36
+
+    ' Reverb 
+    ID3v23Reverb = 37
+    ' Reverb 
+    ID3v22Reverb = 38
+
+    ' Synchronized lyric/text
+    ID3v23SynchronizedLyrics = 39
+    ' Synchronized lyric/text 
+    ID3v22SynchronizedLyrics = 40
+
+    ' Synchronized tempo codes 
+    ID3v23SynchronizedTempoCodes = 41
+    ' Synchronized tempo codes 
+    ID3v22SynchronizedTempoCodes = 42
+
+    ' Beats per minute
+    ID3v23BeatsPerMinute = 43
+    ' BPM 
+    ID3v22BeatsPerMinute = 44
+
+    ' Composers of the song are saved here
+    ID3v23Composers = 45
+    ' Composers of the song are saved here
+    ID3v22Composers = 46
+
+    ' Copyright message 
+    ID3v23CopyrightMessage = 47
+    ' Copyright message 
+    ID3v22CopyrightMessage = 48
+
+    ' Recording dates DDMM 
+    ID3v23RecordingDayMonth = 49
+    ' Recording dates DDMM
+    ID3v22RecordingDayMonth = 50
+
+    ' Playlist delay 
+    ID3v23PlayListDelayMilliseconds = 51
+    ' Playlist delay 
+    ID3v22PlayListDelayMilliseconds = 52
+
+    ' Encoded by
+    ID3v23EncodedBy = 53
+    ' Encoded by
+    ID3v22EncodedBy = 54
+
+    ' Lyricist/Text writer 
+    ID3v23Lyricist = 55
+    ' Lyricist/Text writer 
+    ID3v22Lyricist = 56
+
+    ' File type 
+    ID3v23FileType = 57
+    ' File type 
+    ID3v22FileType = 58
+
+    ' Length 
+    ID3v23DurationHoursMinutes = 59
+    ' Length 
+    ID3v22DurationHoursMinutes = 60
+
+    ' Content group description
+    ID3v23ContentGroupDescription = 61
+    ' Content group description
+    ID3v22ContentGroupDescription = 62
+
+    ' Title
+    ID3v23Title = 63
+    ' Title
+    ID3v22Title = 64
+
+    ' Subtitle(s)/Description Refinement
+    ID3v23Subtitle = 65
+    ' Subtitle/Description Refinement 
+    ID3v22Subtitle = 66
+
+    ' Initial key 
+    ID3v23InitialKey = 67
+    ' Initial key 
+    ID3v22InitialKey = 68
+
+    ' Languages
+    ID3v23Languages = 69
+    ' Languages
+    ID3v22Languages = 70
+
+    ' Length in milliseconds 
+    ID3v23DurationMilliseconds = 71
+    ' Length 
+    ID3v22DurationMilliseconds = 72
+
+    ' Media type 
+    ID3v23MediaType = 73
+    ' Media type 
+    ID3v22MediaType = 74
+
+    ' Original album / movie / show title 
+    ID3v23OriginalAlbum = 75
+    ' Original album / movie / show title 
+    ID3v22OriginalAlbum = 76
+
+    ' Original filename 
+    ID3v23OriginalFileName = 77
+    ' Original filename 
+    ID3v22OriginalFileName = 78
+
+    ' Original lyricist(s) / text writer(s) 
+    ID3v23OriginalLyricist = 79
+    ' Original lyricist(s) / text writer(s) 
+    ID3v22OriginalLyricist = 80
+
+    ' Original artist(s) / performer(s) 
+    ID3v23OriginalArtist = 81
+    ' Original artist(s) / performer(s) 
+    ID3v22OriginalArtist = 82
+
+    ' Original release year 
+    ID3v23OriginalYear = 83
+    ' Original release year
+    ID3v22OriginalYear = 84
+
+    ' Band/orchestra/accompaniment
+    ID3v23Band = 85
+    ' Band/orchestra/accompaniment
+    ID3v22Band = 86
+
+    ' Conductor 
+    ID3v23Conductor = 87
+    ' Conductor 
+    ID3v22Conductor = 88
+
+    ' Interpreted by
+    ID3v23InterpretedBy = 89
+    ' Interpreted by
+    ID3v22InterpretedBy = 90
+
+    ' Part of a set 
+    ID3v23PartOfSet = 91
+    ' Part of a set 
+    ID3v22PartOfSet = 92
+
+    ' Publisher 
+    ID3v23Publisher = 93
+    ' Publisher 
+    ID3v22Publisher = 94
+
+    ' Track Number and Total Number of Tracks
+    ID3v23TrackNum = 95
+    ' Track number/Track of total/Total tracks
+    ID3v22TrackNum = 96
+
+    ' Recording dates 
+    ID3v23RecordingDates = 97
+    ' Recording dates 
+    ID3v22RecordingDates = 98
+
+    ' Size bytes 
+    ID3v23SizeBytes = 99
+    ' Size bytes 
+    ID3v22SizeBytes = 100
+
+    ' International standard recording code (ISRC) 
+    ID3v23InternationalStandardRecordingCode = 101
+    ' International standard recording code (ISRC) 
+    ID3v22InternationalStandardRecordingCode = 102
+
+    ' Software / hardware and settings used for encoding 
+    ID3v23EncoderSettings = 103
+    ' Software/Hardware and settings used for encoding
+    ID3v22EncoderSettings = 104
+
+    ' User Defined Text
+    ID3v23UserDefinedText = 105
+    ' User Defined Text Frame 
+    ID3v22UserDefinedText = 106
+
+    ' Non Standard frame
+    ID3v23NonStandard = 107
+    ' Non Standard frame
+    ID3v22NonStandard = 108
+
+    ' User defined URL frame after terminated text descriptor
+    ID3v23UserDefinedWebAddress = 109
+    ' User defined WebAddress
+    ID3v22UserDefinedWebAddress = 110
+
+    ' Unique file identifier 
+    ID3v23UniqueFileID = 111
+    ' Unique file identifier
+    ID3v22UniqueFileID = 112
+
+    ' Unsynchronized lyric/text transcription
+    ID3v23UnsyncedLyrics = 113
+    ' Unsynchronized lyric/text transcription
+    ID3v22UnsyncedLyrics = 114
+
+    ' Specifies a URL giving where you can buy this thing 
+    ID3v23CommercialInformationWebAddress = 115
+    ' Commercial information 
+    ID3v22CommercialInformationWebAddress = 116
+
+    ' Specifies a URL giving the copyright information (if any) 
+    ID3v23CopyrightInformationWebAddress = 117
+    ' Copyright/Legal information 
+    ID3v22CopyrightInformationWebAddress = 118
+
+    ' Official audio file web page
+    ID3v23OfficialAudioFileWebAddress = 119
+    ' Official audio file web page
+    ID3v22OfficialAudioFileWebAddress = 120
+
+    ' Specifies a URL giving the web site of the 'Main Artist'
+    ID3v23OfficialArtistWebAddress = 121
+    ' Official artist/performer web page
+    ID3v22OfficialArtistWebAddress = 122
+
+    ' Official audio source web page -- URL to the audio's source file
+    ID3v23OfficialAudioSourceWebAddress = 123
+    ' Official audio source web page -- URL to the audio's source file
+    ID3v22OfficialAudioSourceWebAddress = 124
+
+    ' Specifies a URL giving where you can buy the recording label's LPs and other 
+    ' items the recording label produces which are related to the thing
+    ID3v23PublisherWebAddress = 125
+    ' Publishers official web page 
+    ID3v22PublisherWebAddress = 126
+    ' Give a URL of an official web page of an internet station
+    ID3v23OfficialInternetRadioStationWebAddress = 127
+
+    ' Specifies a URL giving the terms of use
+    ID3v23TermsOfUse = 128
+
+
+    ' Specifies a URL of a webpage that lets you pay for this recording
+    ID3v23PaymentWebAddress = 129
+
+    ' Internet radio station name
+    ID3v23InternetRadioStationName = 130
+
+    ' Internet radio station owner
+    ID3v23InternetRadioStationOwner = 131
+
+    ' File owner
+    ID3v23FileOwner = 132
+
+    ' Ownership frame
+    ID3v23Ownership = 133
+
+    ' Private frame
+    ID3v23Private = 134
+
+    ' Commercial frame
+    ID3v23Commercial = 135
+
+    ' Group identification registration
+    ID3v23GroupIdentificationRegistration = 136
+
+    ' Position synchronization frame
+    ID3v23PositionSychronization = 137
+
+    ' Encryption Method Registration
+    ID3v23EncryptionMethodRegistration = 138
+End Enum
