@@ -15,19 +15,19 @@ Public Class ID3v23OriginalFileNameFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalFileName, "TOFN", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalFileName, "TOFN", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal originalFileName As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalFileName, "TOFN", ID3v2TagVersions.ID3v23, originalFileName)
+        MyBase.New(FrameType, FrameID, TagVersion, originalFileName)
 
     End Sub
 End Class
@@ -42,19 +42,19 @@ Public Class ID3v23OriginalLyricistFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalLyricist, "TOLY", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New(ByVal textEncodingType As TextEncodingTypes)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalLyricist, "TOLY", ID3v2TagVersions.ID3v23, textEncodingType)
+        MyBase.New(FrameType, FrameID, TagVersion, textEncodingType)
 
     End Sub
 
     Public Sub New(ByVal originalLyricist As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalLyricist, "TOLY", ID3v2TagVersions.ID3v23, originalLyricist)
+        MyBase.New(FrameType, FrameID, TagVersion, originalLyricist)
 
     End Sub
 End Class
@@ -69,19 +69,19 @@ Public Class ID3v23OriginalYearFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalYear, "TORY", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalYear, "TORY", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal originalYear As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23OriginalYear, "TORY", ID3v2TagVersions.ID3v23, originalYear)
+        MyBase.New(FrameType, FrameID, TagVersion, originalYear)
 
     End Sub
 End Class
@@ -97,7 +97,7 @@ Public Class ID3v23OwnershipFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Ownership, "OWNE", FrameData)
+        MyBase.New(FrameType, FrameID, FrameData)
 
     End Sub
 End Class
@@ -112,25 +112,25 @@ Public Class ID3v23PartOfSetFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PartOfSet, "TPOS", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PartOfSet, "TPOS", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal partNum As Byte)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PartOfSet, "TPOS", ID3v2TagVersions.ID3v23, partNum)
+        MyBase.New(FrameType, FrameID, TagVersion, partNum)
 
     End Sub
 
     Public Sub New(ByVal partNum As Byte, ByVal partCount As Byte)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PartOfSet, "TPOS", ID3v2TagVersions.ID3v23, partNum, partCount)
+        MyBase.New(FrameType, FrameID, TagVersion, partNum, partCount)
 
     End Sub
 End Class
@@ -147,19 +147,19 @@ Public Class ID3v23PaymentWebAddressFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PaymentWebAddress, "WPAY", "Payment Web Address", "Web address for payment of this track", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PaymentWebAddress, "WPAY", "Payment Web Address", "Web address for payment of this track", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal webAddress As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PaymentWebAddress, "WPAY", "Payment Web Address", "Web address for payment of this track", ID3v2TagVersions.ID3v23, webAddress)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion, webAddress)
 
     End Sub
 End Class
@@ -196,7 +196,7 @@ Public Class ID3v23PictureFrame
     ''' </summary>
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Picture, "APIC", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, TagVersion)
 
         Try
 
@@ -271,13 +271,13 @@ Public Class ID3v23PictureFrame
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Picture, "APIC", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal picture As Bitmap, ByVal pictureType As PictureTypes, ByVal description As String, ByVal textEncodingType As TextEncodingTypes)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Picture, "APIC", ID3v2TagVersions.ID3v23, picture, pictureType, description, textEncodingType)
+        MyBase.New(FrameType, FrameID, TagVersion, picture, pictureType, description, textEncodingType)
 
         ' This reads Me.Picture, so it must come after the base constructor that receives the
         ' picture.
@@ -405,17 +405,17 @@ Public Class ID3v23PictureFrame
     Public Overrides Function ToString() As String
 
         Dim width As Integer
-        Dim hight As Integer
+        Dim height As Integer
 
         ' Width and height stay 0 when there is no picture.
         If Not Me.Picture Is Nothing Then
 
             width = Me.Picture.Width
-            hight = Me.Picture.Height
+            height = Me.Picture.Height
 
         End If
 
-        Return String.Format("Size: {0}x{1}; Type: '{2}'; Description: {3}; MIME Type: '{4}'; Text Encoding: {5}", width, hight, Me.PictureType.ToString, Me.Description.AsDisplayString(), mstrMIMEType, Me.TextEncodingType.ToString)
+        Return String.Format("Size: {0}x{1}; Type: '{2}'; Description: {3}; MIME Type: '{4}'; Text Encoding: {5}", width, height, Me.PictureType.ToString, Me.Description.AsDisplayString(), mstrMIMEType, Me.TextEncodingType.ToString)
 
     End Function
 

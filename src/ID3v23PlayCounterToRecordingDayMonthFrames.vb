@@ -22,7 +22,7 @@ Public Class ID3v23PlayCounterFrame
 
     Public Sub New(ByVal counter As Integer)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PlayCounter, "PCNT", "Play Counter", "Play counter", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
         mintCounter = counter
 
@@ -34,7 +34,7 @@ Public Class ID3v23PlayCounterFrame
     ''' </summary>
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PlayCounter, "PCNT", "Play Counter", "Play counter", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
         Try
             mintCounter = ConvertFromBigEndian32(FrameData)
@@ -52,7 +52,7 @@ Public Class ID3v23PlayCounterFrame
 
     Friend Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PlayCounter, "PCNT", "Play Counter", "Play counter", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
     End Sub
 
@@ -121,7 +121,7 @@ Public Class ID3v23PlaylistDelayMillisecondsFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PlayListDelayMilliseconds, "TDLY", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
         Dim delayMilliseconds As Long
 
@@ -158,13 +158,13 @@ Public Class ID3v23PlaylistDelayMillisecondsFrame
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PlayListDelayMilliseconds, "TDLY", ID3v2TagVersions.ID3v23, 0L)
+        MyBase.New(FrameType, FrameID, TagVersion, 0L)
 
     End Sub
 
     Public Sub New(ByVal playlistDelayMilliseconds As Long)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PlayListDelayMilliseconds, "TDLY", ID3v2TagVersions.ID3v23, playlistDelayMilliseconds)
+        MyBase.New(FrameType, FrameID, TagVersion, playlistDelayMilliseconds)
 
     End Sub
 End Class
@@ -195,14 +195,13 @@ Public Class ID3v23PopularimeterFrame
     ''' </summary>
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Popularimeter, "POPM", "Popularimeter", "Popularimeter", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
         Try
 
             Dim indexOfFirstNull As Integer = Array.IndexOf(FrameData, c_byteNull)
             Dim eMail As String = New String(getISO88591Encoding().GetChars(FrameData, 0, indexOfFirstNull))
-            Dim ratingValue As Byte = CByte(FrameData(indexOfFirstNull + 1))
-            Dim frameInfo As String = New String(getISO88591Encoding().GetChars(FrameData))
+            Dim ratingValue As Byte = FrameData(indexOfFirstNull + 1)
             Dim counterBytes As Byte() = SubArray(FrameData, indexOfFirstNull + 2)
             Dim counterValue As Integer? = Nothing
             If counterBytes.Length > 0 Then counterValue = ConvertFromBigEndian32(counterBytes)
@@ -212,16 +211,14 @@ Public Class ID3v23PopularimeterFrame
             With Me
 
                 .EMailAddress = eMail
-                .Rating = CType(ratingValue, Byte?)
+                .Rating = ratingValue
                 .Counter = counterValue
 
             End With
 
         Catch ex As Exception
 
-            Dim Fex As New ID3v2InvalidFrameDataException(Me)
-
-            Exceptions.Add(Fex)
+            Exceptions.Add(New ID3v2InvalidFrameDataException(Me))
 
         End Try
 
@@ -230,13 +227,13 @@ Public Class ID3v23PopularimeterFrame
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Popularimeter, "POPM", "Popularimeter", "Popularimeter", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal rating As Byte, ByVal counter As Integer, ByVal eMailAddress As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Popularimeter, "POPM", "Popularimeter", "Popularimeter", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
         mbytRating = rating
         ' Goes through the property because the counter field is private to the base class.
@@ -321,7 +318,7 @@ Public Class ID3v23PositionSychronizationFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PositionSychronization, "POSS", FrameData)
+        MyBase.New(FrameType, FrameID, FrameData)
 
     End Sub
 End Class
@@ -346,7 +343,7 @@ Public Class ID3v23PrivateFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Private, "PRIV", "Private", "Private binary data", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
         Try
 
@@ -360,9 +357,7 @@ Public Class ID3v23PrivateFrame
 
         Catch ex As Exception
 
-            Dim Fex As New ID3v2InvalidFrameDataException(Me)
-
-            Exceptions.Add(Fex)
+            Exceptions.Add(New ID3v2InvalidFrameDataException(Me))
 
         End Try
 
@@ -370,7 +365,7 @@ Public Class ID3v23PrivateFrame
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Private, "PRIV", "Private", "Private binary data", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
     End Sub
 
@@ -380,7 +375,7 @@ Public Class ID3v23PrivateFrame
     ''' </summary>
     Public Sub New(ByVal ownerIdentifier As String, ByVal privateData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Private, "PRIV", "Private", "Private binary data", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, FrameName, FrameDescription, TagVersion)
 
         mstrOwnerIdentifier = ownerIdentifier
         mbytPrivateData = privateData
@@ -414,9 +409,9 @@ Public Class ID3v23PrivateFrame
         Dim bytes As New MemoryStream
         With New BinaryWriter(bytes)
 
-            Dim identiferBytes As Byte() = getISO88591Encoding().GetBytes(mstrOwnerIdentifier)
+            Dim identifierBytes As Byte() = getISO88591Encoding().GetBytes(mstrOwnerIdentifier)
 
-            .Write(identiferBytes)
+            .Write(identifierBytes)
             .Write(c_byteNull)
             .Write(mbytPrivateData)
 
@@ -462,19 +457,19 @@ Public Class ID3v23PublisherFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Publisher, "TPUB", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New(ByVal textEncodingType As TextEncodingTypes)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Publisher, "TPUB", ID3v2TagVersions.ID3v23, textEncodingType)
+        MyBase.New(FrameType, FrameID, TagVersion, textEncodingType)
 
     End Sub
 
     Public Sub New(ByVal publisher As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23Publisher, "TPUB", ID3v2TagVersions.ID3v23, publisher)
+        MyBase.New(FrameType, FrameID, TagVersion, publisher)
 
     End Sub
 End Class
@@ -489,19 +484,19 @@ Public Class ID3v23PublisherWebAddressFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PublisherWebAddress, "WPUB", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PublisherWebAddress, "WPUB", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal webAddress As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23PublisherWebAddress, "WPUB", ID3v2TagVersions.ID3v23, webAddress)
+        MyBase.New(FrameType, FrameID, TagVersion, webAddress)
 
     End Sub
 End Class
@@ -518,7 +513,7 @@ Public Class ID3v23RecommendedBufferSizeFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23RecommendedBufferSize, "RBUF", FrameData)
+        MyBase.New(FrameType, FrameID, FrameData)
 
     End Sub
 End Class
@@ -532,20 +527,20 @@ Public Class ID3v23RecordingDatesFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23RecordingDates, "TRDA", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New()
 
         ' The cast selects the base constructor overload that takes a TextEncodingTypes.
-        MyBase.New(ID3v2FrameTypes.ID3v23RecordingDates, "TRDA", ID3v2TagVersions.ID3v23, CType(0, TextEncodingTypes))
+        MyBase.New(FrameType, FrameID, TagVersion, TextEncodingTypes.ISO88591)
 
     End Sub
 
     Public Sub New(ByVal recordingDates As String)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23RecordingDates, "TRDA", ID3v2TagVersions.ID3v23, recordingDates)
+        MyBase.New(FrameType, FrameID, TagVersion, recordingDates)
 
     End Sub
 
@@ -562,19 +557,19 @@ Public Class ID3v23RecordingDayMonthFrame
 
     Friend Sub New(ByVal FrameData As Byte())
 
-        MyBase.New(ID3v2FrameTypes.ID3v23RecordingDayMonth, "TDAT", ID3v2TagVersions.ID3v23, FrameData)
+        MyBase.New(FrameType, FrameID, TagVersion, FrameData)
 
     End Sub
 
     Public Sub New()
 
-        MyBase.New(ID3v2FrameTypes.ID3v23RecordingDayMonth, "TDAT", ID3v2TagVersions.ID3v23)
+        MyBase.New(FrameType, FrameID, TagVersion)
 
     End Sub
 
     Public Sub New(ByVal month As Byte, ByVal day As Byte)
 
-        MyBase.New(ID3v2FrameTypes.ID3v23RecordingDayMonth, "TDAT", ID3v2TagVersions.ID3v23, month, day)
+        MyBase.New(FrameType, FrameID, TagVersion, month, day)
 
     End Sub
 End Class
