@@ -134,11 +134,11 @@ Public Class ID3v23InvolvedPeopleListFrame
 				' Persons that are not set are skipped. The rest are written type first,
 				' matching the read order.
 				If involvedPerson.IsSet Then
-					Dim involvmentTypeBytes As [Byte]() = StringToBytes(Me, involvedPerson.InvolvementType, _textEncodingType)
+					Dim involvementTypeBytes As [Byte]() = StringToBytes(Me, involvedPerson.InvolvementType, _textEncodingType)
 					Dim personNameBytes As [Byte]() = StringToBytes(Me, involvedPerson.PersonName, _textEncodingType)
 
 					With writer
-						.Write(involvmentTypeBytes)
+						.Write(involvementTypeBytes)
 						.Write(personNameBytes)
 					End With
 				End If

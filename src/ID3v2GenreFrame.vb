@@ -22,7 +22,7 @@ Public MustInherit Class ID3v2GenreFrame
   ''' <summary>
   ''' The parentheses around a numeric genre reference, as in "(17)".
   ''' </summary>
-  Private m_delimeterCharacterArray() As Char = {"("c, ")"c}
+  Private m_delimiterCharacterArray() As Char = {"("c, ")"c}
 
 #End Region
 
@@ -134,7 +134,7 @@ Public MustInherit Class ID3v2GenreFrame
 
           If IsNumeric(genreToken) Then
 
-            genreToken = genreToken.Trim(m_delimeterCharacterArray)
+            genreToken = genreToken.Trim(m_delimiterCharacterArray)
 
             Try
               ' Values above 255 do not fit a Byte and raise OverflowException, and a token such
@@ -163,7 +163,7 @@ Public MustInherit Class ID3v2GenreFrame
               ' The numeric part of "(17)Rock" is dropped, not looked up: it splits into "17"
               ' and "Rock", and only "Rock" is appended. "(17)(31)" has only numbers, so both
               ' are processed as genre numbers.
-              Dim splitGenreToken() As String = genreToken.Split(m_delimeterCharacterArray, StringSplitOptions.RemoveEmptyEntries)
+              Dim splitGenreToken() As String = genreToken.Split(m_delimiterCharacterArray, StringSplitOptions.RemoveEmptyEntries)
               If Array.TrueForAll(splitGenreToken, Function(part) IsNumeric(part)) Then
                 ProcessGenreArray(splitGenreToken)
               End If

@@ -74,14 +74,14 @@ Public Class ID3v2Tag
                 ' note:  No BitConverter.ToByte() while reading tags - why?  
                 ' Because you end up using BitConverter.GetBytes() when writing out tags, 
                 ' and that returns a byte array of length 1 when a byte is passed.  Ack!
-                Dim tmp_tagver_major As Byte = reader.ReadByte
-                Dim tmp_tagver_minor As Byte = reader.ReadByte
+                Dim majorVersion As Byte = reader.ReadByte
+                Dim revision As Byte = reader.ReadByte
 
                 ' store value of tag flags
                 m_flags = reader.ReadByte
 
                 ' set the tag version
-                m_version = CType(tmp_tagver_major, ID3v2TagVersions)
+                m_version = CType(majorVersion, ID3v2TagVersions)
 
                 ' read tag based on version
                 Select Case m_version
@@ -90,7 +90,7 @@ Public Class ID3v2Tag
                     Case ID3v2TagVersions.ID3v23
                         readID3v23Tag(reader, tagEnd)
                     Case Else
-                        Throw New ID3v2VersionException(tmp_tagver_major, tmp_tagver_minor)
+                        Throw New ID3v2VersionException(majorVersion, revision)
                 End Select
 
             Else ' no id3v2 tag
@@ -160,7 +160,7 @@ Public Class ID3v2Tag
         Dim raw_bytes() As Byte = reader.ReadBytes(boundedReadCount(reader.BaseStream, int_size))
 
         ' remove unsync
-        If m_unsyncenabled Then raw_bytes = removeunsync(raw_bytes)
+        If m_unsyncenabled Then raw_bytes = removeUnsync(raw_bytes)
 
         ' create memorystream and binary reader for reading frame data
         Dim ms As MemoryStream = New MemoryStream(raw_bytes)
@@ -214,7 +214,7 @@ Public Class ID3v2Tag
                     tagEnd = SizeIndicatorBytes + int_size - 1
 
                     ' throw exception
-                    Throw New ID3v2InvalidFrameLengthException(frame_size, propertyToFrameType(frame_id))
+                    Throw New ID3v2InvalidFrameLengthException(frame_size, frameIDToFrameType22(frame_id))
 
                 End Try
 
@@ -235,12 +235,12 @@ Public Class ID3v2Tag
 
         ' now, make sure we're actually at the end of the tag
         ' note:  skip over the padding bytes until the end of the tag is reached
-        Dim bytVar As Byte
+        Dim nextByte As Byte
         Do
             ' read a byte
-            bytVar = reader.ReadByte()
+            nextByte = reader.ReadByte()
 
-        Loop While bytVar = PaddingByte()
+        Loop While nextByte = PaddingByte()
 
         ' set the end location of tag to the last byte before
         ' the first byte of the next frame
@@ -342,7 +342,7 @@ Public Class ID3v2Tag
         Dim raw_bytes() As Byte = reader.ReadBytes(boundedReadCount(reader.BaseStream, int_size))
 
         ' remove unsync
-        If m_unsyncenabled Then raw_bytes = removeunsync(raw_bytes)
+        If m_unsyncenabled Then raw_bytes = removeUnsync(raw_bytes)
 
         ' create memorystream and binary reader for reading frame data
         Dim ms As MemoryStream = New MemoryStream(raw_bytes)
@@ -405,7 +405,7 @@ Public Class ID3v2Tag
                     tagEnd = SizeIndicatorBytes + int_size - 1
 
                     ' throw exception
-                    Throw New ID3v2InvalidFrameLengthException(frame_size, propertyToFrameType23(frame_id))
+                    Throw New ID3v2InvalidFrameLengthException(frame_size, frameIDToFrameType23(frame_id))
 
                 End Try
 
@@ -428,13 +428,13 @@ Public Class ID3v2Tag
 
         ' now, we want to read the padding, so just skip over all
         ' the bytes until the end of the tag is reached
-        Dim bytVar As Byte
+        Dim nextByte As Byte
         Do
 
             ' read a byte
-            bytVar = reader.ReadByte()
+            nextByte = reader.ReadByte()
 
-        Loop While bytVar = PaddingByte()
+        Loop While nextByte = PaddingByte()
 
         ' load the end location of tag to the last byte before
         ' the first byte of the next frame
@@ -466,39 +466,39 @@ Public Class ID3v2Tag
     ''' </summary>
     ''' <param name="bytes">Array of bytes with unsync present.</param>
     ''' <returns>An array of bytes with unsync removed.</returns>
-    Private Function removeunsync(ByVal bytes() As Byte) As Byte()
+    Private Function removeUnsync(ByVal bytes() As Byte) As Byte()
 
         ' start at index 0
         Dim start As Integer = 0
 
         ' convert the array into an arraylist so we can manipulate it more easily
-        Dim al As New ArrayList(bytes)
+        Dim byteList As New ArrayList(bytes)
 
         ' holder for index of unsync tag to remove
-        Dim intVar As Integer
+        Dim ffIndex As Integer
 
         ' remove the unsync
         Do
 
             ' remove the first instance of an 255 byte to the right of the start point
             ' and immediately followed by a zero byte
-            intVar = getfirstffwithoutzeroafter(al, start)
+            ffIndex = getFirstFFFollowedByZero(byteList, start)
 
             ' look for at least one to remove
-            If intVar > -1 Then
+            If ffIndex > -1 Then
 
                 ' remove the element to the right of the 255 found
-                al.RemoveAt(intVar + 1)
+                byteList.RemoveAt(ffIndex + 1)
 
                 ' set the start index for the next loop: the byte after the 255 may be another 255
-                start = intVar + 1
+                start = ffIndex + 1
 
             End If
 
-        Loop While intVar <> -1
+        Loop While ffIndex <> -1
 
         ' convert it to bytes and send it back
-        Return CType(al.ToArray(GetType(Byte)), Byte())
+        Return CType(byteList.ToArray(GetType(Byte)), Byte())
 
     End Function
 
@@ -510,7 +510,7 @@ Public Class ID3v2Tag
     ''' <param name="bytes">Array of bytes to examine.</param>
     ''' <param name="start">Starting index to examine (left to right).</param>
     ''' <returns>Index of first unsync, -1 if not found.</returns>
-    Private Function getfirstffwithoutzeroafter(ByVal bytes As ArrayList, ByVal start As Integer) As Integer
+    Private Function getFirstFFFollowedByZero(ByVal bytes As ArrayList, ByVal start As Integer) As Integer
 
         ' get to work
         If start < bytes.Count Then
@@ -525,7 +525,7 @@ Public Class ID3v2Tag
                 If (idx + 1 < bytes.Count) AndAlso (CType(bytes(idx + 1), Byte) = 0) Then ' '00' found after ff
                     Return idx
                 Else ' '00' not found after '255' found
-                    Return getfirstffwithoutzeroafter(bytes, idx + 1)
+                    Return getFirstFFFollowedByZero(bytes, idx + 1)
                 End If
 
             Else ' not found at all from point to right of start
@@ -972,14 +972,14 @@ Public Class ID3v2Tag
         ' check for encryption or compression
         If flags.Compressed OrElse flags.Encrypted Then
 
-            Dim frame As ID3v2Frame = New ID3v23EncryptedCompressedFrame(propertyToFrameType23(frameId), frameId, frameBytes)
+            Dim frame As ID3v2Frame = New ID3v23EncryptedCompressedFrame(frameIDToFrameType23(frameId), frameId, frameBytes)
 
             If flags.Compressed Then
-                frame.Exceptions.Add(New ID3v2FrameCompressedException(propertyToFrameType23(frameId)))
+                frame.Exceptions.Add(New ID3v2FrameCompressedException(frameIDToFrameType23(frameId)))
             End If
 
             If flags.Encrypted Then
-                frame.Exceptions.Add(New ID3v2FrameEncryptedException(propertyToFrameType23(frameId)))
+                frame.Exceptions.Add(New ID3v2FrameEncryptedException(frameIDToFrameType23(frameId)))
             End If
 
             Return frame
@@ -1404,13 +1404,13 @@ Public Class ID3v2Tag
         fs.Position = m_tagend_offset
 
         ' get the number of file bytes after the tag
-        Dim intVar As Integer = CInt(fs.Length - m_tagend_offset)
+        Dim bytesAfterTag As Integer = CInt(fs.Length - m_tagend_offset)
 
         ' read the rest of the file bytes into memory
-        Dim raw_file_bytes() As Byte = br.ReadBytes(intVar)
+        Dim raw_file_bytes() As Byte = br.ReadBytes(bytesAfterTag)
 
         ' set length of file to length - tag length
-        fs.SetLength(intVar)
+        fs.SetLength(bytesAfterTag)
 
         ' move writing position to beginning of file
         fs.Position = 0
@@ -1543,7 +1543,7 @@ Public Class ID3v2Tag
     ''' <param name="tagLength">Length of the tag.</param>
     ''' <returns>The tag head, represented as a series of bytes.</returns>
     '''---------------------------------------------------------------------------------------
-    Private Function writeTagHead22(ByVal tagLength As Long) As Byte()
+    Private Function writeTagHead(ByVal tagLength As Long) As Byte()
 
         ' create a memorystream and binary writer for writing to memory
         Dim ms As MemoryStream = New MemoryStream()
@@ -1561,7 +1561,7 @@ Public Class ID3v2Tag
         bw.Write(CType(0, Byte))
 
         ' write flag byte
-        bw.Write(CType(m_flags, Byte))
+        bw.Write(m_flags)
 
         ' get the encoded size
         Dim size As ID3v2SizeBytes = encodeID3v2Size(tagLength)
@@ -1787,7 +1787,7 @@ Public Class ID3v2Tag
         Me.m_tagend_offset = lengthbytes
 
         ' create the tag header
-        Dim tagheaderbytes() As Byte = writeTagHead22(CLng(tagBytes.Length + paddingbytes))
+        Dim tagheaderbytes() As Byte = writeTagHead(CLng(tagBytes.Length + paddingbytes))
 
         ' create a byte array to pad over information previously written into the file
         Dim padding_arr() As Byte = New Byte(paddingbytes - 1) {}
@@ -1829,20 +1829,20 @@ Public Class ID3v2Tag
     '''---------------------------------------------------------------------------------------
     Private Function encodeID3v2Size(ByVal size As Long) As ID3v2SizeBytes
 
-        ' set intVar to size to start working
-        Dim intVar As Long = size
+        ' the part of the size still to encode
+        Dim remaining As Long = size
 
         ' holder for the encoded bytes
         Dim result As ID3v2SizeBytes
 
         ' start grunt work
-        result.Byte0 = CByte(Math.Floor(intVar / 2097152))
-        intVar -= result.Byte0 * 2097152
-        result.Byte1 = CByte(Math.Floor(intVar / 16384))
-        intVar -= result.Byte1 * 16384
-        result.Byte2 = CByte(Math.Floor(intVar / 128))
-        intVar -= result.Byte2 * 128
-        result.Byte3 = CByte(intVar)
+        result.Byte0 = CByte(Math.Floor(remaining / 2097152))
+        remaining -= result.Byte0 * 2097152
+        result.Byte1 = CByte(Math.Floor(remaining / 16384))
+        remaining -= result.Byte1 * 16384
+        result.Byte2 = CByte(Math.Floor(remaining / 128))
+        remaining -= result.Byte2 * 128
+        result.Byte3 = CByte(remaining)
 
         ' send it back
         Return result
@@ -1858,12 +1858,12 @@ Public Class ID3v2Tag
     '''---------------------------------------------------------------------------------------
     Private Function decodeID3v2Size(ByVal size As ID3v2SizeBytes) As Integer
 
-        Dim intVar As Integer = size.Byte0 * 2097152
-        intVar = intVar + size.Byte1 * 16384
-        intVar = intVar + size.Byte2 * 128
-        intVar = intVar + size.Byte3
+        Dim decodedSize As Integer = size.Byte0 * 2097152
+        decodedSize = decodedSize + size.Byte1 * 16384
+        decodedSize = decodedSize + size.Byte2 * 128
+        decodedSize = decodedSize + size.Byte3
 
-        Return intVar
+        Return decodedSize
 
     End Function
 
@@ -1925,7 +1925,7 @@ Public Class ID3v2Tag
     ''' <param name="frameId">ID3v2 identifier for a frame.</param>
     ''' <returns>The enumeration for the passed string.</returns>
     '''---------------------------------------------------------------------------------------
-    Private Shared Function propertyToFrameType(ByVal frameId As String) As ID3v2FrameTypes
+    Private Shared Function frameIDToFrameType22(ByVal frameId As String) As ID3v2FrameTypes
 
         Select Case frameId
             ' 2.2
@@ -2061,7 +2061,7 @@ Public Class ID3v2Tag
 
     End Function
 
-    Private Shared Function propertyToFrameType23(ByVal frameId As String) As ID3v2FrameTypes
+    Private Shared Function frameIDToFrameType23(ByVal frameId As String) As ID3v2FrameTypes
 
         Select Case frameId
             Case "TPE1"

@@ -113,14 +113,14 @@ Public Class MPEGFrameInfo
             Dim header1 As Byte = br.ReadByte
 
             If header1 = &HFF Then
-                Dim a_byte As Byte = br.ReadByte
-                If a_byte >= &HE0 Then
+                Dim header2 As Byte = br.ReadByte
+                If header2 >= &HE0 Then
                     Dim header3 As Byte = br.ReadByte
                     Dim header4 As Byte = br.ReadByte
 
-                    d_Level = GetLevel(a_byte)
-                    d_Layer = GetLayer(a_byte)
-                    d_ProtectionFlag = GetProtectionFlag(a_byte)
+                    d_Level = GetLevel(header2)
+                    d_Layer = GetLayer(header2)
+                    d_ProtectionFlag = GetProtectionFlag(header2)
                     d_Bitrate = GetBitrate(d_Level, d_Layer, header3)
                     ' Level must be assigned before this line, because Me.Level returns d_Level.
                     d_Samplerate = GetSamplerate(Me.Level, header3)
@@ -133,7 +133,7 @@ Public Class MPEGFrameInfo
 
                     ' A bitrate index of 0 or 15 yields bitrate 0 and therefore zero duration.
                     ' This is flagged, but parsing continues so the other fields stay filled.
-                    d_Duration = Me.GetDuration(d_Bitrate, audioDataLength)
+                    d_Duration = GetDuration(d_Bitrate, audioDataLength)
                     If d_Duration.Equals(TimeSpan.Zero) Then
                         d_Exception = New MPEGInvalidHeaderZeroDurationException(Me)
                     End If
@@ -486,12 +486,12 @@ Public Class MPEGFrameInfo
     End Function
 
     ''' <summary>
-    ''' Extracts toBit bits starting at bit frmBit, counting bit 0 as the least significant. Int
+    ''' Extracts bitCount bits starting at bit fromBit, counting bit 0 as the least significant. Int
     ''' floors, so each division by a power of two acts as a right shift. Example: 251 (11111011),
-    ''' frmBit 3, toBit 2: Int(251/8)=31, Int(251/32)*4=28, and 31-28=3.
+    ''' fromBit 3, bitCount 2: Int(251/8)=31, Int(251/32)*4=28, and 31-28=3.
     ''' </summary>
-    Private Shared Function GetBitwiseNumber(ByVal byt As Byte, ByVal frmBit As Integer, ByVal toBit As Integer) As Byte
-        Return CByte(Int(byt / (2 ^ frmBit)) - (Int(byt / (2 ^ (frmBit + toBit))) * (2 ^ toBit)))
+    Private Shared Function GetBitwiseNumber(ByVal value As Byte, ByVal fromBit As Integer, ByVal bitCount As Integer) As Byte
+        Return CByte(Int(value / (2 ^ fromBit)) - (Int(value / (2 ^ (fromBit + bitCount))) * (2 ^ bitCount)))
     End Function
 
 #Region " Exception "

@@ -44,7 +44,7 @@ Public Class VBRInfo
     ''' 4-byte frame header. Afterwards the stream is past the last field read, or 4 bytes past
     ''' the offset when no tag matched.
     ''' </summary>
-    Friend Sub New(ByVal reader As IO.BinaryReader, ByVal bitRate As Integer, ByVal modeType As ModeTypes, ByVal layerType As LayerTypes, ByVal levelType As LevelTypes)
+    Friend Sub New(ByVal reader As IO.BinaryReader, ByVal sampleRate As Integer, ByVal modeType As ModeTypes, ByVal layerType As LayerTypes, ByVal levelType As LevelTypes)
         Dim totalOffset As Integer = GetStartOfXingBytes(modeType, levelType)
         reader.BaseStream.Position += totalOffset
 
@@ -77,7 +77,7 @@ Public Class VBRInfo
         If hasFrames Then
             Dim buffer() As Byte = reader.ReadBytes(4)
             m_FrameCount = ConvertFromBigEndian32(buffer)
-            m_Ms = GetMSFromBitRate(m_FrameCount.Value, bitRate, layerType, levelType)
+            m_Ms = GetMSFromSampleRate(m_FrameCount.Value, sampleRate, layerType, levelType)
         End If
 
         ' Next 4 bytes are the total number of bytes in the file... read from Big-endian.
@@ -103,11 +103,11 @@ Public Class VBRInfo
 
 #Region " Private methods for calculations "
 
-    Private Function GetMSFromBitRate(ByVal frameCount As Long, ByVal bitRate As Integer, ByVal layerType As LayerTypes, ByVal levelType As LevelTypes) As TimeSpan
-        Dim bitsPerFrame As Integer = GetNumberOfBitsPerFrame(layerType, levelType)
-        ' Example: 10000 frames x 1152 / 44100 = 261.22 s, or 261224.5 ms. A zero bitRate
+    Private Function GetMSFromSampleRate(ByVal frameCount As Long, ByVal sampleRate As Integer, ByVal layerType As LayerTypes, ByVal levelType As LevelTypes) As TimeSpan
+        Dim samplesPerFrame As Integer = GetNumberOfSamplesPerFrame(layerType, levelType)
+        ' Example: 10000 frames x 1152 / 44100 = 261.22 s, or 261224.5 ms. A zero sampleRate
         ' gives infinity or NaN, and TimeSpan.FromMilliseconds then throws.
-        Dim totalSecondsVBR As Double = (frameCount * bitsPerFrame) / bitRate
+        Dim totalSecondsVBR As Double = (frameCount * samplesPerFrame) / sampleRate
         Dim msVBR As Double = totalSecondsVBR * 1000
         Return TimeSpan.FromMilliseconds(msVBR)
     End Function
@@ -196,7 +196,7 @@ Public Class VBRInfo
     ''' These are the per-frame sample counts from the MPEG standard. An Unknown or Reserved
     ''' layer, or Layer 3 with an Unknown level, returns 0.
     ''' </summary>
-    Private Function GetNumberOfBitsPerFrame(ByVal layerType As LayerTypes, ByVal levelType As LevelTypes) As Integer
+    Private Function GetNumberOfSamplesPerFrame(ByVal layerType As LayerTypes, ByVal levelType As LevelTypes) As Integer
         Select Case layerType
             Case layerTypes.MPEGLayer1
                 Return 384
