@@ -126,8 +126,6 @@ Public Class ID3v1Tag
 
 			Dim strComment As String = New String(binReader.ReadChars(30))
 
-			Dim blnCommentHasTrackNum As Boolean
-
 			' v1.1 of ID3 stores track num at end of comment
 			If (strComment.Substring(28, 1) <> ControlChars.NullChar) Then
 				mstrComments = StripNullAndTrailingChars(strComment)

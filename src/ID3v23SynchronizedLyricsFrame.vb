@@ -94,7 +94,7 @@ Public Class ID3v23SynchronizedLyricsFrame : Inherits ID3v2Frame
         Dim lyricText As String
         Dim timeStampBytes() As Byte
         Dim timeStamp As Integer
-        Select Case CType(Me.TextEncodingType, TextEncodingTypes)
+        Select Case Me.TextEncodingType
             Case TextEncodingTypes.ISO88591
                 Do
                     terminatorIndex = Array.IndexOf(frameBytes, c_byteNull, position)

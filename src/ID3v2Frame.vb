@@ -1188,10 +1188,10 @@ Public MustInherit Class ID3v2TextEncodingFrame
     Friend Overrides Function GetFrameBytes() As Byte()
 
 
-        Dim m As MemoryStream = New MemoryStream()
-        Dim bw As BinaryWriter = New BinaryWriter(m)
+        Dim ms As MemoryStream = New MemoryStream()
+        Dim bw As BinaryWriter = New BinaryWriter(ms)
         ' The text bytes are produced before anything is written, so the stream holds no
-        ' partial frame if GetTextBytes throws.
+        ' partial frame if StringToBytesNoTerminator throws.
         Dim textBytes As Byte() = StringToBytesNoTerminator(Me, Me.Text, Me.TextEncodingType)
 
 
@@ -1203,7 +1203,7 @@ Public MustInherit Class ID3v2TextEncodingFrame
         End With
 
 
-        Return m.ToArray()
+        Return ms.ToArray()
 
     End Function
 

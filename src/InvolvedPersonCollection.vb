@@ -69,9 +69,7 @@ Public Class InvolvedPersonCollection
 		' Sorting InnerList directly skips the CollectionBase hooks, so the sort raises no
 		' further events. It runs before RaiseEvent so handlers see the list already sorted by
 		' name through InvolvedPerson.CompareTo.
-		Dim lci As ArrayList = Me.InnerList
-
-		lci.Sort()
+		Me.InnerList.Sort()
 
 		RaiseEvent ListChanged(Me, ev)
 
