@@ -205,9 +205,7 @@ Public Class ID3v23RelativeVolumeAdjustmentFrame : Inherits ID3v2Frame
     ''' </summary>
     Private Function GetAdjustmentFlags(ByVal bass As Byte, ByVal center As Byte, ByVal leftBack As Byte, _
                    ByVal rightBack As Byte, ByVal left As Byte, ByVal right As Byte) As Byte
-        Dim flagsValue As Integer = ((bass * 32) + (center * 16) + (leftBack * 8) + (rightBack * 4) + (left * 2) + (right * 1))
-        Dim flags As Byte = flagsValue
-        Return flags
+        Return ((bass * 32) + (center * 16) + (leftBack * 8) + (rightBack * 4) + (left * 2) + (right * 1))
     End Function
 
 #End Region

@@ -170,7 +170,7 @@ Public Class ID3v2Tag
         Dim frame_id As String = String.Empty
 
         ' initialize counter for reading tag (tag_size + header 10 bytes)
-        Dim j As Long = 0
+        Dim bytesRead As Long = 0
         Do
 
             ' declare variables to hold tag values
@@ -229,9 +229,9 @@ Public Class ID3v2Tag
 
             ' increment counter to keep track of how many tags we've read
             ' note:  add in the size of the tag header also
-            j += 6 + CLng(frame_size)
+            bytesRead += 6 + CLng(frame_size)
 
-        Loop While j < int_size
+        Loop While bytesRead < int_size
 
         ' now, make sure we're actually at the end of the tag
         ' note:  skip over the padding bytes until the end of the tag is reached
@@ -352,7 +352,7 @@ Public Class ID3v2Tag
         Dim frame_id As String = String.Empty
 
         ' initialize counter for reading tag (tag_size + header 10 bytes)
-        Dim j As Long = 0
+        Dim bytesRead As Long = 0
         Do
 
             ' declare variables to hold tag values
@@ -422,9 +422,9 @@ Public Class ID3v2Tag
 
             ' increment counter to keep track of how many tags we've read
             ' note:  add in the size of the tag header also
-            j += 10 + CLng(frame_size)
+            bytesRead += 10 + CLng(frame_size)
 
-        Loop While j < int_size
+        Loop While bytesRead < int_size
 
         ' now, we want to read the padding, so just skip over all
         ' the bytes until the end of the tag is reached

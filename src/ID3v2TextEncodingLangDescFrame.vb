@@ -43,13 +43,13 @@ Public MustInherit Class ID3v2TextEncodingLangDescFrame
          Me.TextEncodingType = encodingType
 
          ' Get language from the next three bytes in array.
-         Dim languageBytes As Char() = getISO88591Encoding().GetChars(frameBytes, 1, 3)
+         Dim languageChars As Char() = getISO88591Encoding().GetChars(frameBytes, 1, 3)
          Dim language As String
 
          ' A bad language code is not fatal: language becomes empty and description and text are
          ' still parsed.
          Try
-            language = SetLanguage(Me, languageBytes)
+            language = SetLanguage(Me, languageChars)
          Catch ex As ID3v2InvalidLanguageCodeException
             language = String.Empty
             Me.Exceptions.Add(ex)
@@ -83,11 +83,9 @@ Public MustInherit Class ID3v2TextEncodingLangDescFrame
    End Property
 
    Public Overrides Function ToString() As String
-      Dim toStr As String = String.Format("Text: {0}; Description: {1}; Language: {2}; Text Encoding: {3}", _
+      Return String.Format("Text: {0}; Description: {1}; Language: {2}; Text Encoding: {3}", _
             Me.Text.AsDisplayString(), Me._description.AsDisplayString(), _
             Me.Language.AsDisplayString(), Me.TextEncodingType)
-
-      Return toStr
    End Function
 
    ''' <summary>

@@ -39,8 +39,7 @@ Public MustInherit Class ID3v2TextFrame
    Friend Overrides Function GetFrameBytes() As Byte()
       ' Mirrors the constructor: ISO-8859-1 with no encoding byte. Other encodings are handled by
       ' subclasses overriding this.
-      Dim byteBuf As Byte() = getISO88591Encoding().GetBytes(Me._text)
-      Return byteBuf
+      Return getISO88591Encoding().GetBytes(Me._text)
    End Function
 
    Public Overrides ReadOnly Property IsSet() As Boolean
