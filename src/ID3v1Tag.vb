@@ -161,8 +161,6 @@ Public Class ID3v1Tag
 			' decimal digits.
 			If (strLyrics3v2TagID = "LYRICS200") Then
 
-				mblnHasLyrics3v2Tag = True
-
 				' See if there is an LYRICS3v2 tag - 6 bytes before LYRICS3v2 ID
 				binReader.BaseStream.Position = (lngLength - mcbytID3v1TagSize - mcbytID3Lyrics3v2TagIDSize - 6)
 
